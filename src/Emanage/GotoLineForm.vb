@@ -1,0 +1,27 @@
+Namespace Emanage
+Public Class GotoLineForm
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' LineNo must hold a number; CInt rounds fractional text and throws on text it cannot
+        ' convert.
+        Form1.GotoLine(CInt(LineNo.Text))
+    End Sub
+
+
+    Private Sub GotoLineForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Me.Hide()
+        Form1.EditorFocus()
+        ' Cancelling the close keeps this instance alive, so the dialog is only hidden and can be
+        ' shown again.
+        e.Cancel = True
+    End Sub
+
+    Private Sub GotoLineForm_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+
+    End Sub
+
+    Private Sub GotoLineForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Form1.RestorePos()
+    End Sub
+End Class
+End Namespace
