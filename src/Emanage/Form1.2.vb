@@ -13,8 +13,6 @@ Partial Public Class Form1
     Dim SelText, SelSmart As String
     Dim FileString As String
 
-    Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
-    Public Shared BreakNotify As Boolean
 
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents MenuFileSave As System.Windows.Forms.ToolStripMenuItem
@@ -25,14 +23,6 @@ Partial Public Class Form1
     Friend WithEvents ExpTree1 As ExpTreeLib.ExpTree
     Friend WithEvents FavoritesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
-
-    <Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessage")> _
-    Overloads Shared Function SendMessage(ByVal hWnd As Integer, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
-    <Runtime.InteropServices.DllImport("user32", EntryPoint:="SendMessage")> _
-    Public Shared Function SendMessageString(ByVal hWnd As IntPtr, ByVal message As Integer, ByVal data As Integer, ByVal s As String) As Integer
-    End Function
 
     Protected Overrides Sub WndProc(ByRef m As Message)
         Try

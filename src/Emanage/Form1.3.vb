@@ -11,19 +11,6 @@ Partial Public Class Form1
     Dim CurrentTopLinePos As Integer
     Dim CurrentColumnPos As Integer
 
-    ''' <summary>
-    ''' Handles and pointers pass as 32-bit Integer values.
-    ''' </summary>
-    <DllImport("user32.dll")> Public Shared Function SendMessage(ByVal hWnd As Integer, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
-    ''' <summary>
-    ''' CharSet.Ansi marshals the string as bytes in the system ANSI code page.
-    ''' </summary>
-    <DllImportAttribute("user32", EntryPoint:="SendMessage", CharSet:=CharSet.Ansi)> _
-    Public Shared Function SendMessageString(ByVal hWnd As IntPtr, ByVal message As Integer, ByVal data As Integer, ByVal s As String) As Integer
-    End Function
-
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents ToolStripSaveAll As System.Windows.Forms.ToolStripButton
 

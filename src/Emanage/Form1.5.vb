@@ -26,29 +26,6 @@ Partial Public Class Form1
     Private FullScreenWidth As Integer
     Private FullScreenHeight As Integer
 
-    ''  BEGIN: Set the focus to the active document ''
-    <DllImport("user32", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-Public Shared Function SetFocus(ByVal hwnd As IntPtr) As IntPtr
-    End Function
-    ''  END: Set the focus to the active document ''
-
-    <DllImport("user32.dll")> _
-    Public Shared Function SetWindowPos(ByVal hWnd As IntPtr, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal uFlags As Integer) As Integer
-    End Function
-
-
-    <DllImport("user32.dll")> _
-Public Shared Function SendMessage(ByVal hWnd As Integer, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
-    ''' <summary>
-    ''' Without a CharSet, the String is marshalled as ANSI bytes, which is the char* form that
-    ''' Scintilla text messages take.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SendMessage")> _
-Public Shared Function SendMessageString(ByVal hWnd As IntPtr, ByVal message As Integer, ByVal data As Integer, ByVal s As String) As Integer
-    End Function
-
     ''  BEGIN: Search and replace request ''
     Sub SearchReplace(ByVal ReplaceWhat As String, ByVal ReplaceWith As String)
 

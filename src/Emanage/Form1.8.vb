@@ -179,6 +179,27 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Selects the next tab, wrapping round to the first, and shows its document as a tab click
+    ''' does.
+    ''' </summary>
+    Private Sub NextFileTab() Handles NextFileTabToolStripMenuItem.Click
+        TabControl1.SelectedIndex = (TabControl1.SelectedIndex + 1) Mod TabControl1.TabCount
+        TabControl1_Click(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Selects the previous tab, wrapping round to the last, and shows its document.
+    ''' </summary>
+    Private Sub PrevFileTab() Handles FileTabToolStripMenuItem.Click
+        TabControl1.SelectedIndex = (TabControl1.SelectedIndex + TabControl1.TabCount - 1) Mod TabControl1.TabCount
+        TabControl1_Click(Nothing, Nothing)
+    End Sub
+
+    Private Sub RecentFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecentFilesToolStripMenuItem.Click
+        SaveRecentFiles(Nothing)
+    End Sub
+
     Private Sub TabControl1_Deselected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabControl1.Deselected
 
         ' The position is saved for the tab being left, before TabControl1_Click swaps documents
@@ -645,7 +666,7 @@ Partial Public Class Form1
         ReindentCode()
     End Sub
 
-    Private Sub ANSIToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ANSIToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ANSIToolStripMenuItem.Click
         ' Index -1 passes no tab position, unlike the deleted-file branch of the timer.
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "ANSI", -1)
         SetFormTitle()

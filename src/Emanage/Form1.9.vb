@@ -28,40 +28,40 @@ Namespace Emanage
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub UTF8ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UTF8ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UTF8ToolStripMenuItem.Click
         ' SetFormTitle runs after SaveStamp so the title is rebuilt once the encoding change has
         ' been applied. The tab's ToolTipText is what gets passed as the file argument.
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "UTF-8", -1)
         SetFormTitle()
     End Sub
-    Private Sub UTF8WithoutDOMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UTF8WithoutDOMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UTF8WithoutDOMToolStripMenuItem.Click
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "UTF-8 without BOM", -1)
         SetFormTitle()
     End Sub
-    Private Sub UCSBIGToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UCSBIGToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UCSBIGToolStripMenuItem.Click
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "UCS-2 Big Endian", -1)
         SetFormTitle()
     End Sub
-    Private Sub UCSLittleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UCSLittleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UCSLittleToolStripMenuItem.Click
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "UCS-2 Little Endian", -1)
         SetFormTitle()
     End Sub
-    Private Sub RenameToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RenameToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameToolStripMenuItem1.Click
         ' Rename is a Save As that starts from the current tab's path; plain Save As passes
         ' Nothing instead.
         FileSaveAs(TabControl1.SelectedTab.ToolTipText)
     End Sub
-    Private Sub CloseAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllToolStripMenuItem.Click
         FileCloseAll(Nothing)
     End Sub
-    Private Sub CloseAllButActiveDocumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseAllButActiveDocumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllButActiveDocumentToolStripMenuItem.Click
         FileCloseAllButThis()
     End Sub
 
-    Private Sub CloseAllBUTThisToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseAllBUTThisToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllBUTThisToolStripMenuItem.Click
         FileCloseAllButThis()
     End Sub
-    Private Sub SaveAsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveAsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem1.Click
         FileSaveAs(Nothing)
     End Sub
     Private Sub RenameToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameToolStripMenuItem.Click
@@ -70,13 +70,13 @@ Partial Public Class Form1
     Private Sub DeleteToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem1.Click
         FileDelete()
     End Sub
-    Private Sub DeleteFromDiskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteFromDiskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteFromDiskToolStripMenuItem.Click
         FileDelete()
     End Sub
     Private Sub MenuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuFileSave.Click
         FileSave()
     End Sub
-    Private Sub MenuControlSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuControlSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuControlSave.Click
         FileSave()
     End Sub
     Private Sub PreferencesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -263,7 +263,7 @@ Partial Public Class Form1
     End Sub
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
-    Private Sub ToolStripButtonSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButtonSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonSave.Click
         FileSave()
     End Sub
     Private Sub ToolStripButton10_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -312,16 +312,16 @@ Partial Public Class Form1
     Private Sub ToolStripButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FileSave()
     End Sub
-    Private Sub ToolStripSaveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripSaveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripSaveAll.Click
         FileSaveAll()
     End Sub
-    Private Sub ToolStripButtonNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButtonNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonNew.Click
         FileNew()
     End Sub
     Private Sub NewToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem1.Click
         FileNew()
     End Sub
-    Private Sub ToolStripButtonOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButtonOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonOpen.Click
         FileOpen("")
     End Sub
     Private Sub SiteManagerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SiteManagerToolStripMenuItem.Click

@@ -7,7 +7,7 @@ Imports System.Drawing.Text
 Imports System.ComponentModel
 Imports System.Xml.Linq
 Imports System.Runtime.InteropServices
-Namespace Mirevik
+Namespace Emanage
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -371,14 +371,14 @@ Partial Public Class Form1
     ''' <param name="e"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function VarPtr(ByVal e As Object) As Integer
+    Public Function VarPtr(ByVal e As Object) As Long
         ' This method is like VarPtr, and it returns a numeric
         ' value that is the physical memory address of the Object e
         ' In VB6 this was much easier with VarPtr()
         Dim GC As System.Runtime.InteropServices.GCHandle = _
             System.Runtime.InteropServices.GCHandle.Alloc(e, _
             System.Runtime.InteropServices.GCHandleType.Pinned)
-        Dim PinnedObjAdr As Integer = GC.AddrOfPinnedObject.ToInt32
+        Dim PinnedObjAdr As Long = GC.AddrOfPinnedObject.ToInt64
         GC.Free()
         Return PinnedObjAdr
     End Function

@@ -1,7 +1,7 @@
 Option Compare Text
 Imports System.Text
 Imports System.IO
-Namespace Mirevik
+Namespace Emanage
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
