@@ -7,6 +7,32 @@ Namespace FlatTabControl
 
         Public Property myBackColor As Color = SystemColors.Control
 
+        Public Shadows ReadOnly Property TabPages As TabPageList
+            Get
+                Return New TabPageList(Me)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The pages; For Each walks a copy of them, as on Windows, so that a page can be removed
+        ''' inside the loop.
+        ''' </summary>
+        Public Class TabPageList
+            Inherits TabPageCollection
+
+            Public Sub New(ByVal Owner As TabControl)
+                MyBase.New(Owner)
+            End Sub
+
+            Public Shadows Function GetEnumerator() As IEnumerator
+                Dim Pages(Count - 1) As TabPage
+                For i As Integer = 0 To Count - 1
+                    Pages(i) = Me(i)
+                Next
+                Return Pages.GetEnumerator()
+            End Function
+        End Class
+
         Protected Overrides Sub OnDrawItem(ByVal e As DrawItemEventArgs)
             Dim Page As TabPage = TabPages(e.Index)
             Dim Bounds As Rectangle = GetTabRect(e.Index)

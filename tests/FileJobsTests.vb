@@ -1,0 +1,130 @@
+Imports System.IO
+Imports System.Text
+Imports Emanage
+
+''' <summary>
+''' The file jobs, run through Form1's menu items and toolbar buttons on files each test makes.
+''' </summary>
+Public Class FileJobsTests
+    Implements IDisposable
+
+    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly Editor As New Form1()
+
+    Public Sub New()
+        Directory.CreateDirectory(Folder)
+        Editor.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Editor.Dispose()
+        Directory.Delete(Folder, True)
+    End Sub
+
+    Private Function MakeFile(ByVal Name As String, ByVal Text As String) As String
+        Dim FileName As String = Path.Combine(Folder, Name)
+        File.WriteAllText(FileName, Text)
+        Return FileName
+    End Function
+
+    ''' <summary>Types Text at the caret of the document on screen.</summary>
+    Private Sub TypeText(ByVal Text As String)
+        Form1.SendMessageString(Constant.sci, Constant.SCI_REPLACESEL, 0, Text)
+    End Sub
+
+    <Fact>
+    Public Sub OpenShowsTheFileInItsOwnTab()
+        Dim FileName As String = MakeFile("page.php", "<?php echo 1; ?>")
+        Editor.FileOpen(FileName)
+        Assert.Equal("page.php", Editor.TabControl1.SelectedTab.Text)
+        Assert.Equal(FileName, Editor.TabControl1.SelectedTab.ToolTipText)
+        Assert.Equal("<?php echo 1; ?>", Editor.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub NewButtonOpensAnEmptyTab()
+        Editor.ToolStripButtonNew.PerformClick()
+        Assert.Equal(2, Editor.TabControl1.TabCount)
+        Assert.Equal("New 2", Editor.TabControl1.SelectedTab.Text)
+        Assert.True(String.IsNullOrEmpty(Editor.GetText()))
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheEditedTextAndMarksTheTabSaved()
+        Dim FileName As String = MakeFile("a.txt", "one")
+        Editor.FileOpen(FileName)
+        TypeText("new ")
+        Assert.Equal(1, Editor.TabControl1.SelectedTab.ImageIndex)
+        Editor.ToolStripButtonSave.PerformClick()
+        Assert.Equal("new one", File.ReadAllText(FileName))
+        Assert.Equal(0, Editor.TabControl1.SelectedTab.ImageIndex)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAllWritesEveryModifiedTab()
+        Dim First As String = MakeFile("first.txt", "1")
+        Dim Second As String = MakeFile("second.txt", "2")
+        Editor.FileOpen(First)
+        TypeText("a")
+        Editor.FileOpen(Second)
+        TypeText("b")
+        Editor.FileOpen(First)
+        Editor.ToolStripSaveAll.PerformClick()
+        Assert.Equal("a1", File.ReadAllText(First))
+        Assert.Equal("b2", File.ReadAllText(Second))
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPreviousFileTabWrapRoundAndShowTheirDocument()
+        Editor.FileOpen(MakeFile("first.txt", "first text"))
+        Editor.FileOpen(MakeFile("second.txt", "second text"))
+        Editor.NextFileTabToolStripMenuItem.PerformClick()
+        Assert.Equal(0, Editor.TabControl1.SelectedIndex)
+        Editor.NextFileTabToolStripMenuItem.PerformClick()
+        Assert.Equal("first text", Editor.GetText())
+        Editor.FileTabToolStripMenuItem.PerformClick()
+        Editor.FileTabToolStripMenuItem.PerformClick()
+        Assert.Equal(2, Editor.TabControl1.SelectedIndex)
+        Assert.Equal("second text", Editor.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub CloseAllButThisKeepsOnlyTheActiveTab()
+        Editor.FileOpen(MakeFile("first.txt", "first text"))
+        Editor.FileOpen(MakeFile("second.txt", "second text"))
+        Editor.CloseAllBUTThisToolStripMenuItem.PerformClick()
+        Assert.Equal(1, Editor.TabControl1.TabCount)
+        Assert.Equal("second.txt", Editor.TabControl1.SelectedTab.Text)
+        Assert.Equal("second text", Editor.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub CloseAllLeavesOneEmptyTab()
+        Editor.FileOpen(MakeFile("first.txt", "first text"))
+        Editor.CloseAllToolStripMenuItem.PerformClick()
+        Assert.Equal(1, Editor.TabControl1.TabCount)
+        Assert.Equal("", Editor.TabControl1.SelectedTab.ToolTipText)
+        Assert.True(String.IsNullOrEmpty(Editor.GetText()))
+    End Sub
+
+    <Fact>
+    Public Sub EncodingItemsDecideTheBytesThatSaveWrites()
+        Dim FileName As String = MakeFile("enc.txt", "abc")
+        Editor.FileOpen(FileName)
+        Editor.UTF8ToolStripMenuItem.PerformClick()
+        Editor.ToolStripButtonSave.PerformClick()
+        Assert.Equal(New Byte() {&HEF, &HBB, &HBF, 97, 98, 99}, File.ReadAllBytes(FileName))
+        Editor.UCSLittleToolStripMenuItem.PerformClick()
+        Editor.ToolStripButtonSave.PerformClick()
+        Assert.Equal(New Byte() {&HFF, &HFE, 97, 0, 98, 0, 99, 0}, File.ReadAllBytes(FileName))
+    End Sub
+
+    <Fact>
+    Public Sub RecentFilesMenuListsTheStoredFiles()
+        Dim FileName As String = MakeFile("recent.txt", "x")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "RecentFiles", FileName)
+        Editor.RecentFilesToolStripMenuItem.PerformClick()
+        Assert.Equal("1: " & FileName, Editor.RecentFilesToolStripMenuItem.DropDownItems(0).Text)
+    End Sub
+End Class
