@@ -83,6 +83,7 @@ Namespace SciLexer
             SetStyle(ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
             TabStop = True
             BackColor = Color.White
+            ForeColor = Color.Black
             Cursor = Cursors.IBeam
             DocId = CreateDocument()
             Doc = Documents(DocId)
