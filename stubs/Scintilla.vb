@@ -206,22 +206,50 @@ Namespace SciLexer
             If CaretIn Then SetSelection(SelAnchor, Caret) Else SetSelection(Start + Blanks.Length, Start + Blanks.Length)
         End Sub
 
-        Private Function FoldLevel(ByVal Line As Integer) As Integer
+        ''' <summary>Each line's fold level: 0x400 + the nesting of { } at its start (less the blocks it
+        ''' closes), + 0x2000 on a line that opens a block it does not close.</summary>
+        Private Function FoldLevels() As Integer()
             Dim Starts As List(Of Integer) = LineStarts()
-            Dim Level As Integer = 0, Opened As Integer = 0
-            For i As Integer = 0 To Length - 1
-                Dim c As Char = Doc.Text(i)
-                If i >= Starts(Line) And (Line + 1 >= Starts.Count OrElse i < Starts(Line + 1)) Then
-                    If c = "{"c Then Opened += 1
-                    If c = "}"c Then If Opened > 0 Then Opened -= 1 Else Level -= 1
-                ElseIf Line + 1 < Starts.Count AndAlso i >= Starts(Line + 1) Then
-                    Exit For
-                Else
-                    If c = "{"c Then Level += 1
-                    If c = "}"c Then Level = Math.Max(0, Level - 1)
-                End If
+            Dim Levels(Starts.Count - 1) As Integer
+            Dim Nesting As Integer = 0
+            For Line As Integer = 0 To Starts.Count - 1
+                Dim Level As Integer = Nesting, Opened As Integer = 0
+                For i As Integer = Starts(Line) To If(Line + 1 < Starts.Count, Starts(Line + 1), Length) - 1
+                    If Doc.Text(i) = "{"c Then Opened += 1 : Nesting += 1
+                    If Doc.Text(i) = "}"c Then
+                        If Opened > 0 Then Opened -= 1 Else Level -= 1
+                        Nesting = Math.Max(0, Nesting - 1)
+                    End If
+                Next
+                Levels(Line) = &H400 + Math.Max(0, Level) + If(Opened > 0, &H2000, 0)
             Next
-            Return &H400 + Math.Max(0, Level) + If(Opened > 0, &H2000, 0)
+            Return Levels
+        End Function
+
+        ''' <summary>The lines not hidden inside a contracted block, in order.</summary>
+        Private Function VisibleLines() As List(Of Integer)
+            Dim Levels() As Integer = FoldLevels()
+            Dim Visible As New List(Of Integer)
+            Dim Line As Integer = 0
+            While Line < Levels.Length
+                Visible.Add(Line)
+                Dim Header As Integer = Line
+                Line += 1
+                If Doc.Contracted.Contains(Header) Then
+                    While Line < Levels.Length AndAlso (Levels(Line) And &HFFF) > (Levels(Header) And &HFFF)
+                        Line += 1
+                    End While
+                End If
+            End While
+            Return Visible
+        End Function
+
+        ''' <summary>The visible line Rows rows away from Line (or from the visible line before it).</summary>
+        Private Function VisibleLine(ByVal Line As Integer, ByVal Rows As Integer) As Integer
+            Dim Visible As List(Of Integer) = VisibleLines()
+            Dim Index As Integer = Visible.BinarySearch(Line)
+            If Index < 0 Then Index = Math.Max(0, (Not Index) - 1)
+            Return Visible(Math.Max(0, Math.Min(Index + Rows, Visible.Count - 1)))
         End Function
 
 #End Region
@@ -281,6 +309,7 @@ Namespace SciLexer
                 Caret = Shift(Caret, Position, Count, 0)
                 TargetStart = Shift(TargetStart, Position, Count, 0)
                 TargetEnd = Shift(TargetEnd, Position, Count, 0)
+                ShiftContracted(Line, -Removed)
                 Notify(SCN_MODIFIED, Position, 0, &H2 Or &H10, Count, -Removed)
             End If
             If NewText.Length > 0 Then
@@ -292,9 +321,19 @@ Namespace SciLexer
                 SelAnchor = Shift(SelAnchor, Position, 0, NewText.Length)
                 Caret = Shift(Caret, Position, 0, NewText.Length)
                 TargetEnd = Shift(TargetEnd, Position, 0, NewText.Length)
+                ShiftContracted(Line, Added)
                 Notify(SCN_MODIFIED, Position, 0, &H1 Or &H10, NewText.Length, Added)
             End If
             UiPending = True
+        End Sub
+
+        ''' <summary>Contracted headers below Line move with their lines.</summary>
+        Private Sub ShiftContracted(ByVal Line As Integer, ByVal Delta As Integer)
+            Dim Moved As New HashSet(Of Integer)
+            For Each Header As Integer In Doc.Contracted
+                If Header <= Line Then Moved.Add(Header) Else If Header + Delta > Line Then Moved.Add(Header + Delta)
+            Next
+            Doc.Contracted = Moved
         End Sub
 
         Private Shared Function Shift(ByVal Value As Integer, ByVal Position As Integer, ByVal Removed As Integer, ByVal Inserted As Integer) As Integer
@@ -392,6 +431,43 @@ Namespace SciLexer
             Next
             GroupDepth -= 1
             If First <> Last Then SetSelection(PositionFromLine(First), If(Last + 1 < LineCount(), PositionFromLine(Last + 1), Length))
+        End Sub
+
+        ''' <summary>LINESJOIN: each line end inside the target becomes one space.</summary>
+        Private Sub LinesJoin()
+            GroupDepth += 1 : GroupId += 1
+            Dim i As Integer = TargetStart
+            While i < Math.Min(TargetEnd, Length)
+                If Doc.Text(i) = vbCr Or Doc.Text(i) = vbLf Then
+                    Dim Space As String = If(i > 0 AndAlso Doc.Text(i - 1) <> " "c, " ", "")
+                    Edit(i, If(Doc.Text(i) = vbCr AndAlso i + 1 < Length AndAlso Doc.Text(i + 1) = vbLf, 2, 1), Space)
+                    i += Space.Length
+                Else
+                    i += 1
+                End If
+            End While
+            GroupDepth -= 1
+        End Sub
+
+        ''' <summary>LINESSPLIT: the target's lines are broken after a blank so that none is wider than Pixels.</summary>
+        Private Sub LinesSplit(ByVal Pixels As Integer)
+            Dim Columns As Integer = Math.Max(1, CInt(Pixels / CharWidth))
+            GroupDepth += 1 : GroupId += 1
+            Dim Line As Integer = LineFromPosition(TargetStart), Last As Integer = LineFromPosition(TargetEnd)
+            While Line <= Last
+                Dim Start As Integer = PositionFromLine(Line)
+                Dim Limit As Integer = Math.Max(Start + 1, FindColumn(Line, Columns))
+                If Limit < LineEnd(Line) Then
+                    Dim Break As Integer = Limit
+                    While Break > Start AndAlso Doc.Text(Break - 1) <> " "c And Doc.Text(Break - 1) <> vbTab
+                        Break -= 1
+                    End While
+                    Edit(If(Break > Start, Break, Limit), 0, vbCrLf)
+                    Last += 1
+                End If
+                Line += 1
+            End While
+            GroupDepth -= 1
         End Sub
 
         Private Sub CopyText(ByVal Text As String)
@@ -579,7 +655,7 @@ Namespace SciLexer
                 Case 2166 : Return LineFromPosition(wi)
                 Case 2167 : Return PositionFromLine(wi)
                 Case 2136 : Return LineEnd(wi)
-                Case 2168 : ScrollTo(FirstLine + li) : XOffset = Math.Max(0, XOffset + CInt(wi * CharWidth)) : UiPending = True
+                Case 2168 : ScrollTo(VisibleLine(FirstLine, li)) : XOffset = Math.Max(0, XOffset + CInt(wi * CharWidth)) : UiPending = True
                 Case 2170 : ReplaceSelection(ReadString(lp))
                 Case 2173 : Return If(Clipboard.ContainsText(), 1, 0)
                 Case 2175 ' EMPTYUNDOBUFFER
@@ -607,10 +683,10 @@ Namespace SciLexer
                 Case 2197 : Return SearchInTarget(ReadString(lp, wi))
                 Case 2198 : SearchFlags = wi
                 Case 2199 : Return SearchFlags
-                Case 2223 : Return If(PositionFromLine(wi) < 0, &H400, FoldLevel(wi))
+                Case 2223 : Return If(PositionFromLine(wi) < 0, &H400, FoldLevels()(wi))
                 Case 2230 : Return If(Doc.Contracted.Contains(wi), 0, 1)
-                Case 2231 ' TOGGLEFOLD
-                    If Not Doc.Contracted.Remove(wi) Then Doc.Contracted.Add(wi)
+                Case 2231 ' TOGGLEFOLD, on a line that opens a block
+                    If Not Doc.Contracted.Remove(wi) AndAlso PositionFromLine(wi) >= 0 AndAlso (FoldLevels()(wi) And &H2000) <> 0 Then Doc.Contracted.Add(wi)
                     Invalidate()
                 Case 2242
                     If wi >= 0 And wi < MarginWidths.Length Then MarginWidths(wi) = li
@@ -618,6 +694,8 @@ Namespace SciLexer
                 Case 2243 : Return If(wi >= 0 And wi < MarginWidths.Length, MarginWidths(wi), 0)
                 Case 2276 : Return CInt(ReadString(lp).Length * CharWidth)
                 Case 2287 : TargetStart = SelStart : TargetEnd = SelEnd
+                Case 2288 : LinesJoin()
+                Case 2289 : LinesSplit(If(wi > 0, wi, ClientSize.Width - TextLeft))
                 Case 2325 : Return 0 ' CANCEL
                 Case 2327 : Indent(False)
                 Case 2328 : Indent(True)
@@ -655,7 +733,7 @@ Namespace SciLexer
                 Case 2456 : Return FindColumn(wi, li)
                 Case 2056 : If wi = 32 Then FontName = ReadString(lp) : ApplyFont()
                 Case 2055 : If wi = 32 Then FontSize = li : ApplyFont()
-                Case 2091, 2275, 2423 ' GETSTYLEBITS, GETSCROLLWIDTH, GETSELECTIONMODE
+                Case 2091, 2269, 2275, 2423 ' GETSTYLEBITS, GETWRAPMODE, GETSCROLLWIDTH, GETSELECTIONMODE
                     Return If(Kept.ContainsKey(Msg - 1), Kept(Msg - 1), 0)
                 Case 4011 ' GETSTYLEBITSNEEDED
                     Return If(Kept.ContainsKey(4001) AndAlso (Kept(4001) = 4 Or Kept(4001) = 69), 7, 5)
@@ -691,9 +769,13 @@ Namespace SciLexer
 
         Private Sub ShowCaret()
             Dim Line As Integer = LineFromPosition(Caret)
+            ' A caret moved into a contracted block opens it, as the real window does.
+            While VisibleLine(Line, 0) <> Line
+                Doc.Contracted.Remove(VisibleLine(Line, 0))
+            End While
             Dim Visible As Integer = Math.Max(1, ClientSize.Height \ LineHeight)
             If Line < FirstLine Then ScrollTo(Line)
-            If Line >= FirstLine + Visible Then ScrollTo(Line - Visible + 1)
+            If Line > VisibleLine(FirstLine, Visible - 1) Then ScrollTo(VisibleLine(Line, 1 - Visible))
             Dim x As Integer = CInt(Column(Caret) * CharWidth)
             Dim Room As Integer = Math.Max(CInt(CharWidth), ClientSize.Width - TextLeft - CInt(CharWidth))
             If x < XOffset Then XOffset = x
@@ -714,9 +796,12 @@ Namespace SciLexer
             g.Clear(BackColor)
             Dim Starts As List(Of Integer) = LineStarts()
             Dim Left As Integer = TextLeft
+            Dim Visible As List(Of Integer) = VisibleLines()
+            Dim Levels() As Integer = FoldLevels()
+            Dim First As Integer = Visible.IndexOf(VisibleLine(FirstLine, 0))
             For Row As Integer = 0 To ClientSize.Height \ LineHeight
-                Dim Line As Integer = FirstLine + Row
-                If Line >= Starts.Count Then Exit For
+                If First + Row >= Visible.Count Then Exit For
+                Dim Line As Integer = Visible(First + Row)
                 Dim y As Integer = Row * LineHeight
                 Dim Start As Integer = Starts(Line), Finish As Integer = LineEnd(Line)
                 g.SetClip(New Rectangle(Left, y, ClientSize.Width - Left, LineHeight))
@@ -733,6 +818,15 @@ Namespace SciLexer
                 End If
                 If Line < Doc.Markers.Count AndAlso Doc.Markers(Line) <> 0 And MarginWidths(1) > 0 Then
                     g.FillEllipse(Brushes.SteelBlue, MarginWidths(0) + 3, y + 3, Math.Min(MarginWidths(1), LineHeight) - 6, LineHeight - 6)
+                End If
+                If (Levels(Line) And &H2000) <> 0 And MarginWidths(2) > 0 Then
+                    Dim Box As New Rectangle(MarginWidths(0) + MarginWidths(1) + 2, y + (LineHeight - 9) \ 2, 8, 8)
+                    g.DrawRectangle(Pens.Gray, Box)
+                    g.DrawLine(Pens.Black, Box.Left + 2, Box.Top + 4, Box.Right - 2, Box.Top + 4)
+                    If Doc.Contracted.Contains(Line) Then
+                        g.DrawLine(Pens.Black, Box.Left + 4, Box.Top + 2, Box.Left + 4, Box.Bottom - 2)
+                        g.DrawLine(Pens.Gray, Left, y + LineHeight - 1, ClientSize.Width, y + LineHeight - 1)
+                    End If
                 End If
                 If Line = LineFromPosition(Caret) And Focused Then
                     Dim x As Single = Left - XOffset + Column(Caret) * CharWidth
@@ -781,10 +875,10 @@ Namespace SciLexer
                         MoveCaret(If(SelStart <> SelEnd And Not e.Shift, SelStart, Math.Max(0, Caret - If(Caret >= 2 AndAlso Doc.Text.Substring(Caret - 2, 2) = vbCrLf, 2, 1))), e.Shift)
                     Case Keys.Right
                         MoveCaret(If(SelStart <> SelEnd And Not e.Shift, SelEnd, Math.Min(Length, Caret + If(Caret + 2 <= Length AndAlso Doc.Text.Substring(Caret, 2) = vbCrLf, 2, 1))), e.Shift)
-                    Case Keys.Up : If Line > 0 Then MoveCaret(FindColumn(Line - 1, Col), e.Shift)
-                    Case Keys.Down : If Line + 1 < LineCount() Then MoveCaret(FindColumn(Line + 1, Col), e.Shift)
-                    Case Keys.PageUp : MoveCaret(FindColumn(Math.Max(0, Line - Page), Col), e.Shift)
-                    Case Keys.PageDown : MoveCaret(FindColumn(Math.Min(LineCount() - 1, Line + Page), Col), e.Shift)
+                    Case Keys.Up : If Line > 0 Then MoveCaret(FindColumn(VisibleLine(Line, -1), Col), e.Shift)
+                    Case Keys.Down : If Line + 1 < LineCount() Then MoveCaret(FindColumn(VisibleLine(Line, 1), Col), e.Shift)
+                    Case Keys.PageUp : MoveCaret(FindColumn(VisibleLine(Line, -Page), Col), e.Shift)
+                    Case Keys.PageDown : MoveCaret(FindColumn(VisibleLine(Line, Page), Col), e.Shift)
                     Case Keys.Home : MoveCaret(If(e.Control, 0, PositionFromLine(Line)), e.Shift)
                     Case Keys.End : MoveCaret(If(e.Control, Length, LineEnd(Line)), e.Shift)
                     Case Keys.Delete
@@ -836,7 +930,7 @@ Namespace SciLexer
         End Sub
 
         Private Function PositionFromPoint(ByVal p As Point) As Integer
-            Dim Line As Integer = Math.Max(0, Math.Min(FirstLine + p.Y \ LineHeight, LineCount() - 1))
+            Dim Line As Integer = VisibleLine(FirstLine, Math.Max(0, p.Y \ LineHeight))
             Return FindColumn(Line, CInt(Math.Round((p.X - TextLeft + XOffset) / CharWidth)))
         End Function
 
@@ -902,7 +996,7 @@ Namespace SciLexer
             MyBase.OnMouseWheel(e)
             BeginOperation()
             Try
-                ScrollTo(FirstLine - e.Delta \ 40)
+                ScrollTo(VisibleLine(FirstLine, -e.Delta \ 40))
                 UiPending = True
             Finally
                 EndOperation()

@@ -6,31 +6,7 @@ Imports Emanage
 ''' The file jobs, run through Form1's menu items and toolbar buttons on files each test makes.
 ''' </summary>
 Public Class FileJobsTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-    Private ReadOnly Editor As New Form1()
-
-    Public Sub New()
-        Directory.CreateDirectory(Folder)
-        Editor.Show()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Editor.Dispose()
-        Directory.Delete(Folder, True)
-    End Sub
-
-    Private Function MakeFile(ByVal Name As String, ByVal Text As String) As String
-        Dim FileName As String = Path.Combine(Folder, Name)
-        File.WriteAllText(FileName, Text)
-        Return FileName
-    End Function
-
-    ''' <summary>Types Text at the caret of the document on screen.</summary>
-    Private Sub TypeText(ByVal Text As String)
-        Form1.SendMessageString(Constant.sci, Constant.SCI_REPLACESEL, 0, Text)
-    End Sub
+    Inherits EditorTest
 
     <Fact>
     Public Sub OpenShowsTheFileInItsOwnTab()

@@ -87,6 +87,7 @@ Public Module Constant
     Public Const SCI_SETMARGINWIDTHN As Integer = 2242
     Public Const SCI_SETMARGINMASKN As Integer = 2244
     Public Const SCI_SETWRAPMODE As Integer = 2268
+    Public Const SCI_GETLINEENDPOSITION As Integer = 2136
     Public Const SCI_SETSCROLLWIDTH As Integer = 2274
     Public Const SCI_TEXTWIDTH As Integer = 2276
     Public Const SCI_TARGETFROMSELECTION As Integer = 2287

@@ -233,11 +233,11 @@ Partial Public Class Form1
                 ' non-blank character. Every branch below sets it again.
                 SendMessage(Constant.sci, Constant.SCI_SETLINEINDENTATION, i, 0)
                 lineStart = SendMessage(Constant.sci, Constant.SCI_GETLINEINDENTPOSITION, i, 0)
-                SendMessage(Constant.sci, Constant.SCI_SETSEL, lineStart, lineStart + 1)
+                SendMessage(Constant.sci, Constant.SCI_SETSEL, lineStart, SendMessage(Constant.sci, Constant.SCI_GETLINEENDPOSITION, i, 0))
                 Dim c As String
                 c = GetOneCharacter()
-                ' Only the first character counts. "{" keeps this line's level and raises the next
-                ' by 4; "}" lowers before setting, so it lines up with its "{". For "if (a) {",
+                ' Only the line's last character counts. "{" keeps this line's level and raises the
+                ' next by 4; "}" lowers before setting, so it lines up with its "{". For "if (a) {",
                 ' "b();" and "}" the levels are 0, 4, 0.
                 If c = "{" Then
                     SendMessage(Constant.sci, Constant.SCI_SETLINEINDENTATION, i, indentCount)

@@ -441,10 +441,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub LineSplitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineSplitToolStripMenuItem.Click
+        SendMessage(Constant.sci, 2287, 0, 0)
         SendMessage(Constant.sci, 2289, 0, 0)
     End Sub
 
     Private Sub LinesJoinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinesJoinToolStripMenuItem.Click
+        SendMessage(Constant.sci, 2287, 0, 0)
         SendMessage(Constant.sci, 2288, 0, 0)
 
     End Sub

@@ -128,7 +128,7 @@ Partial Public Class Form1
     Private Sub ToggleBookmarkToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub WordWrapToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WordWrapToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WordWrapToolStripMenuItem.Click
         ' The Checked state is flipped in step with the wrap mode sent, so the menu tick always
         ' matches the editor.
         Dim text As Boolean = (Not WordWrapToolStripMenuItem.Checked)
@@ -140,7 +140,7 @@ Partial Public Class Form1
             WordWrapToolStripMenuItem.Checked = False
         End If
     End Sub
-    Private Sub GotoMatchingBraceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GotoMatchingBraceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GotoMatchingBraceToolStripMenuItem.Click
         ' -1 means no matching brace is known, and nothing is moved.
         If MatchingBracePos = -1 Then
         Else
@@ -266,25 +266,25 @@ Partial Public Class Form1
     Private Sub ToolStripButtonSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonSave.Click
         FileSave()
     End Sub
-    Private Sub ToolStripButton10_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton10_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
         SendMessage(sci, SCI_CUT, 0, 0)
     End Sub
-    Private Sub ToolStripButton11_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton11_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
         SendMessage(sci, SCI_COPY, 0, 0)
     End Sub
     Private Sub ToolStripButton9_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FindToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
-    Private Sub ToolStripButtonUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButtonUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonUndo.Click
         SendMessage(sci, SCI_UNDO, 0, 0)
     End Sub
-    Private Sub ToolStripButtonPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButtonPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonPaste.Click
         ' BreakNotify is held only for the duration of the paste.
         BreakNotify = True
         SendMessage(sci, SCI_PASTE, 0, 0)
         BreakNotify = False
     End Sub
-    Private Sub ToolStripButtonRedo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButtonRedo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonRedo.Click
         SendMessage(sci, SCI_REDO, 0, 0)
     End Sub
 

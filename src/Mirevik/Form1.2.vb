@@ -128,8 +128,8 @@ Partial Public Class Form1
     Public Function GetSelText() As String
         Try
             BreakNotify = True
-            ' A reported 6 gives a 5-byte buffer and 4 returned bytes.
-            Dim size As Integer = SendMessage(Constant.sci, 2161, 0, 0) - 1
+            ' The reported size counts the NUL: 6 gives a 6-byte buffer and 5 returned bytes.
+            Dim size As Integer = SendMessage(Constant.sci, 2161, 0, 0)
             If size <= 0 Then
                 BreakNotify = False
                 Return String.Empty
