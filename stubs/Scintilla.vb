@@ -1,8 +1,9 @@
 ' Stand-in for the "Scintilla" window of SciLexer.dll (a Windows DLL, not there under Mono). It keeps
 ' its documents, does the work of the messages Form1 sends and tells its parent of changes with
-' WM_NOTIFY and an SCNotification, synchronously, as the real window does. Positions count
-' characters; text handed over in buffers is Encoding.Default bytes ending in NUL. Its drawing is
-' plain: text, caret, selection, line numbers and bookmarks, in one font, without syntax colours.
+' WM_NOTIFY and an SCNotification, as the real window does: synchronously, but SCN_UPDATEUI when
+' it next paints. Positions count characters; text handed over in buffers is Encoding.Default
+' bytes ending in NUL. Its drawing is plain: text, caret, selection, line numbers, bookmarks and
+' fold boxes, in one font, without syntax colours.
 Imports System.Runtime.InteropServices
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -262,11 +263,7 @@ Namespace SciLexer
 
         Private Sub EndOperation()
             Depth -= 1
-            If Depth = 0 And UiPending Then
-                UiPending = False
-                Invalidate()
-                Notify(SCN_UPDATEUI)
-            End If
+            If Depth = 0 And UiPending Then Invalidate()
         End Sub
 
         Private Sub Notify(ByVal Code As Integer, Optional ByVal Position As Integer = 0, Optional ByVal Ch As Integer = 0, Optional ByVal ModificationType As Integer = 0, Optional ByVal ChangeLength As Integer = 0, Optional ByVal LinesAdded As Integer = 0, Optional ByVal Margin As Integer = 0)
@@ -792,6 +789,12 @@ Namespace SciLexer
         End Function
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            ' As in the real window, SCN_UPDATEUI comes with the next paint, after the messages
+            ' that changed the text, the selection or the view.
+            If UiPending Then
+                UiPending = False
+                Notify(SCN_UPDATEUI)
+            End If
             Dim g As Graphics = e.Graphics
             g.Clear(BackColor)
             Dim Starts As List(Of Integer) = LineStarts()

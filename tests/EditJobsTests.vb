@@ -113,6 +113,7 @@ Public Class EditJobsTests
     Public Sub StatusBarFollowsTheCaretAndTheText()
         Editor.FileOpen(MakeFile("a.txt", "ab" & vbCrLf & "cd"))
         Sci(Constant.SCI_SETSEL, 5, 5)
+        Paint()
         Assert.Equal("2", Editor.LineLabel.Text)
         Assert.Equal("2", Editor.ColLabel.Text)
         TypeText("x")
@@ -124,9 +125,11 @@ Public Class EditJobsTests
     Public Sub GotoMatchingBraceMovesToThePartnerAndIsGreyedWithoutOne()
         Editor.FileOpen(MakeFile("a.php", "f(x);"))
         Sci(Constant.SCI_SETSEL, 1, 1)
+        Paint()
         Editor.GotoMatchingBraceToolStripMenuItem.PerformClick()
         Assert.Equal(3, Sci(Constant.SCI_GETCURRENTPOS))
         Sci(Constant.SCI_SETSEL, 5, 5)
+        Paint()
         Assert.False(Editor.GotoMatchingBraceToolStripMenuItem.Enabled)
     End Sub
 

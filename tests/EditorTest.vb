@@ -1,23 +1,69 @@
 Imports System.IO
+Imports System.Reflection
 Imports Emanage
 
 ''' <summary>
-''' A shown Form1 and a folder of files for one test; both go when the test ends.
+''' The program's own Form1 (its default instance, which Find and the other dialogs call), shown,
+''' and a folder of files for one test; both go when the test ends.
 ''' </summary>
 Public MustInherit Class EditorTest
     Implements IDisposable
 
     Protected ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-    Protected ReadOnly Editor As New Form1()
+    Protected Editor As Form1
+    ''' <summary>The texts of the message boxes that Answering closed.</summary>
+    Protected ReadOnly Messages As New List(Of String)
+
+    Private Shared ReadOnly FormsProperty As PropertyInfo = GetType(Form1).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic)
 
     Protected Sub New()
         Directory.CreateDirectory(Folder)
-        Editor.Show()
+        Restart()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Editor.Dispose()
+        DefaultForm("Form1", Nothing)
         Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>Reads My.Forms.Name, or disposes it when Value is Nothing.</summary>
+    Protected Shared Function DefaultForm(ByVal Name As String, Optional ByVal Value As Object = 0) As Form
+        Dim Forms As Object = FormsProperty.GetValue(Nothing)
+        Dim Member As PropertyInfo = Forms.GetType().GetProperty(Name)
+        If Value Is Nothing Then Member.SetValue(Forms, Nothing) Else Return CType(Member.GetValue(Forms), Form)
+        Return Nothing
+    End Function
+
+    ''' <summary>The program's Find and Replace dialog.</summary>
+    Protected ReadOnly Property Finder As Find
+        Get
+            Return CType(DefaultForm("Find"), Find)
+        End Get
+    End Property
+
+    ''' <summary>Closes the editor with its dialogs and starts it again, as a restart does.</summary>
+    Protected Sub Restart()
+        For Each Name As String In New String() {"Form1", "Find", "GotoLineForm", "Preferences", "Style"}
+            DefaultForm(Name, Nothing)
+        Next
+        Editor = CType(DefaultForm("Form1"), Form1)
+        Editor.Show()
+    End Sub
+
+    ''' <summary>Runs Job; each message box it shows is answered with Answer, its text kept in Messages.</summary>
+    Protected Sub Answering(ByVal Job As Action, Optional ByVal Answer As DialogResult = DialogResult.OK)
+        Using Closer As New Timer With {.Interval = 50}
+            AddHandler Closer.Tick, Sub()
+                                        For Each Box As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                            If Box.GetType().Name = "MessageBoxForm" Then
+                                                Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+                                                Box.DialogResult = Answer
+                                            End If
+                                        Next
+                                    End Sub
+            Closer.Start()
+            Job()
+        End Using
     End Sub
 
     Protected Function MakeFile(ByVal Name As String, ByVal Text As String) As String
@@ -29,6 +75,11 @@ Public MustInherit Class EditorTest
     ''' <summary>Types Text at the caret of the document on screen.</summary>
     Protected Sub TypeText(ByVal Text As String)
         Form1.SendMessageString(Constant.sci, Constant.SCI_REPLACESEL, 0, Text)
+    End Sub
+
+    ''' <summary>Lets the editor paint: it tells Form1 of a moved caret or selection then.</summary>
+    Protected Sub Paint()
+        Application.DoEvents()
     End Sub
 
     ''' <summary>Sends the editor on screen a message, as Form1 does.</summary>

@@ -206,7 +206,7 @@ Partial Public Class Form1
                     ' Replacing text changes lengths, so the end limit is read again after every
                     ' replacement.
                     If Find.InSelection.Checked = True Then
-                        SearchToPos = SendMessage(sci, 2009, 0, 0)
+                        SearchToPos = SendMessage(sci, SCI_GETSELECTIONEND, 0, 0)
                     End If
 
                 End If
@@ -214,7 +214,7 @@ Partial Public Class Form1
                 If OccurrencesNo = 0 Then
                     If Find.InSelection.Checked = True Then
                         SearchFromPos = SendMessage(sci, 2008, 0, 0)
-                        SearchToPos = SendMessage(sci, 2009, 0, 0)
+                        SearchToPos = SendMessage(sci, SCI_GETSELECTIONEND, 0, 0)
                         SendMessage(sci, SCI_TARGETFROMSELECTION, 0, 0)
 
                     Else

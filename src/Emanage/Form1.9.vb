@@ -89,7 +89,7 @@ Partial Public Class Form1
     Private Sub OpenWebPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         OpenWebPage.Show(Me)
     End Sub
-    Private Sub FindNextPasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindNextPasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindNextPasteToolStripMenuItem.Click
         ' Wrap-around is turned off so the search stops at the end of the document rather than
         ' pasting over an earlier match.
         Find.FindSearchUp.Checked = False
@@ -100,7 +100,7 @@ Partial Public Class Form1
             SendMessage(sci, SCI_PASTE, 0, 0)
         End If
     End Sub
-    Private Sub FindPreviousAndPasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindPreviousAndPasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindPreviousAndPasteToolStripMenuItem.Click
         Find.FindSearchUp.Checked = True
         Find.FindWrapAround.Checked = False
         If SearchFind(Find.FindWhat.Text) = True Then
