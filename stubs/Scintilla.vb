@@ -88,6 +88,9 @@ Namespace SciLexer
             Cursor = Cursors.IBeam
             DocId = CreateDocument()
             Doc = Documents(DocId)
+            Controls.Add(AutoList)
+            Controls.Add(CallTip)
+            AddHandler AutoList.MouseClick, Sub() CompleteFromClick()
             ApplyFont()
         End Sub
 
@@ -264,6 +267,8 @@ Namespace SciLexer
         Private Sub EndOperation()
             Depth -= 1
             If Depth = 0 And UiPending Then Invalidate()
+            If Depth = 0 AndAlso AutoList.Visible AndAlso (Caret < AutoStart Or LineFromPosition(Caret) <> LineFromPosition(AutoStart)) Then AutoList.Visible = False
+            If Depth = 0 AndAlso CallTip.Visible AndAlso (Caret < CallTipStart Or LineFromPosition(Caret) <> LineFromPosition(CallTipStart)) Then CallTip.Visible = False
         End Sub
 
         Private Sub Notify(ByVal Code As Integer, Optional ByVal Position As Integer = 0, Optional ByVal Ch As Integer = 0, Optional ByVal ModificationType As Integer = 0, Optional ByVal ChangeLength As Integer = 0, Optional ByVal LinesAdded As Integer = 0, Optional ByVal Margin As Integer = 0)
@@ -635,7 +640,12 @@ Namespace SciLexer
                 Case 2046 : Return If(wi >= 0 And wi < Doc.Markers.Count, Doc.Markers(wi), 0)
                 Case 2078 : GroupDepth += 1 : If GroupDepth = 1 Then GroupId += 1
                 Case 2079 : GroupDepth = Math.Max(0, GroupDepth - 1)
-                Case 2102 : Return 0 ' AUTOCACTIVE
+                Case 2100 : ShowList(wi, ReadString(lp))
+                Case 2102 : Return If(AutoList.Visible, 1, 0)
+                Case 2104 : CompleteList()
+                Case 2106 : AutoSeparator = ChrW(wi)
+                Case 2200 : ShowTip(wi, ReadString(lp))
+                Case 2202 : Return If(CallTip.Visible, 1, 0)
                 Case 2126 : SetIndentation(wi, li)
                 Case 2127 : Return If(PositionFromLine(wi) < 0, 0, Indentation(wi))
                 Case 2128 : Return IndentPosition(wi)
@@ -693,7 +703,7 @@ Namespace SciLexer
                 Case 2287 : TargetStart = SelStart : TargetEnd = SelEnd
                 Case 2288 : LinesJoin()
                 Case 2289 : LinesSplit(If(wi > 0, wi, ClientSize.Width - TextLeft))
-                Case 2325 : Return 0 ' CANCEL
+                Case 2325 : AutoList.Visible = False : CallTip.Visible = False
                 Case 2327 : Indent(False)
                 Case 2328 : Indent(True)
                 Case 2333 : Zoom = Math.Min(20, Zoom + 1) : ApplyFont()
@@ -728,9 +738,10 @@ Namespace SciLexer
                     If Line = LineCount() - 1 Then Text = vbCrLf & Text
                     Edit(If(Line = LineCount() - 1, Length, PositionFromLine(Line + 1)), 0, Text)
                 Case 2456 : Return FindColumn(wi, li)
-                Case 2056 : If wi = 32 Then FontName = ReadString(lp) : ApplyFont()
+                Case 2056 ' STYLESETFONT: the name's printable start, as a byte array without a NUL may be handed over
+                    If wi = 32 Then FontName = New String(ReadString(lp).TakeWhile(Function(c As Char) c >= " "c And c <= "~"c).ToArray()) : ApplyFont()
                 Case 2055 : If wi = 32 Then FontSize = li : ApplyFont()
-                Case 2091, 2269, 2275, 2423 ' GETSTYLEBITS, GETWRAPMODE, GETSCROLLWIDTH, GETSELECTIONMODE
+                Case 2091, 2269, 2275, 2423, 4002 ' GETSTYLEBITS, GETWRAPMODE, GETSCROLLWIDTH, GETSELECTIONMODE, GETLEXER
                     Return If(Kept.ContainsKey(Msg - 1), Kept(Msg - 1), 0)
                 Case 4011 ' GETSTYLEBITSNEEDED
                     Return If(Kept.ContainsKey(4001) AndAlso (Kept(4001) = 4 Or Kept(4001) = 69), 7, 5)
@@ -750,6 +761,7 @@ Namespace SciLexer
             If EditorFont.Name <> FontName Then EditorFont = New Font(FontFamily.GenericMonospace, Points)
             CharWidth = TextRenderer.MeasureText(New String("M"c, 20), EditorFont, Size.Empty, TextFormatFlags.NoPadding).Width / 20.0F
             LineHeight = EditorFont.Height
+            Font = EditorFont
             Invalidate()
         End Sub
 
@@ -850,6 +862,75 @@ Namespace SciLexer
 
 #End Region
 
+#Region "Auto-completion list and call tip"
+
+        Private ReadOnly AutoList As New ListBox With {.Visible = False, .TabStop = False, .IntegralHeight = False}
+        Private ReadOnly CallTip As New Label With {.Visible = False, .BorderStyle = BorderStyle.FixedSingle, .BackColor = Color.LightYellow, .ForeColor = Color.Black}
+        Private AutoSeparator As Char = " "c
+        Private AutoStart, CallTipStart As Integer
+
+        ''' <summary>The point below the character at Position.</summary>
+        Private Function PointBelow(ByVal Position As Integer) As Point
+            Dim Visible As List(Of Integer) = VisibleLines()
+            Dim Row As Integer = Visible.IndexOf(VisibleLine(LineFromPosition(Position), 0)) - Visible.IndexOf(VisibleLine(FirstLine, 0))
+            Return New Point(TextLeft - XOffset + CInt(Column(Position) * CharWidth), (Row + 1) * LineHeight)
+        End Function
+
+        ''' <summary>AUTOCSHOW: the list, split on the separator, under the Entered characters before the caret.</summary>
+        Private Sub ShowList(ByVal Entered As Integer, ByVal List As String)
+            AutoList.Items.Clear()
+            AutoList.Items.AddRange(List.Split(New Char() {AutoSeparator}, StringSplitOptions.RemoveEmptyEntries))
+            If AutoList.Items.Count = 0 Then Return
+            AutoStart = Math.Max(0, Caret - Entered)
+            AutoList.Font = EditorFont
+            AutoList.Bounds = New Rectangle(PointBelow(AutoStart), New Size(240, Math.Min(8, AutoList.Items.Count) * AutoList.ItemHeight + 4))
+            AutoList.Visible = True
+            FilterList()
+        End Sub
+
+        ''' <summary>Selects the first item that starts with what was typed since the list opened; with none the list closes.</summary>
+        Private Sub FilterList()
+            Dim Typed As String = Doc.Text.Substring(AutoStart, Caret - AutoStart)
+            Dim Comparison As StringComparison = If(Kept.ContainsKey(2115) AndAlso Kept(2115) <> 0, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)
+            For i As Integer = 0 To AutoList.Items.Count - 1
+                If CStr(AutoList.Items(i)).StartsWith(Typed, Comparison) Then
+                    AutoList.SelectedIndex = i
+                    Return
+                End If
+            Next
+            AutoList.Visible = False
+        End Sub
+
+        ''' <summary>AUTOCCOMPLETE: the chosen item takes the place of what was typed since the list opened.</summary>
+        Private Sub CompleteList()
+            If Not AutoList.Visible Then Return
+            AutoList.Visible = False
+            If AutoList.SelectedItem Is Nothing Then Return
+            SetSelection(AutoStart, Caret, False)
+            ReplaceSelection(CStr(AutoList.SelectedItem))
+        End Sub
+
+        Private Sub CompleteFromClick()
+            BeginOperation()
+            Try
+                CompleteList()
+            Finally
+                EndOperation()
+            End Try
+            Focus()
+        End Sub
+
+        ''' <summary>CALLTIPSHOW: Text under Position until the caret leaves the line or goes back before where it was.</summary>
+        Private Sub ShowTip(ByVal Position As Integer, ByVal Text As String)
+            CallTip.Font = EditorFont
+            CallTip.Text = Text
+            CallTip.Bounds = New Rectangle(PointBelow(Clamp(Position)), TextRenderer.MeasureText(Text, EditorFont) + New Size(6, 4))
+            CallTipStart = Caret
+            CallTip.Visible = True
+        End Sub
+
+#End Region
+
 #Region "Keyboard and mouse"
 
         Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
@@ -873,6 +954,25 @@ Namespace SciLexer
                 Dim Col As Integer = Column(Caret)
                 Dim Page As Integer = Math.Max(1, ClientSize.Height \ LineHeight - 1)
                 e.Handled = True
+                If e.KeyCode = Keys.Escape And (AutoList.Visible Or CallTip.Visible) Then
+                    AutoList.Visible = False
+                    CallTip.Visible = False
+                    e.SuppressKeyPress = True
+                    Return
+                End If
+                If AutoList.Visible Then
+                    e.SuppressKeyPress = True
+                    Select Case e.KeyCode
+                        Case Keys.Up, Keys.Down
+                            AutoList.SelectedIndex = Math.Max(0, Math.Min(AutoList.Items.Count - 1, AutoList.SelectedIndex + If(e.KeyCode = Keys.Up, -1, 1)))
+                            Return
+                        Case Keys.Enter, Keys.Tab
+                            CompleteList()
+                            Return
+                    End Select
+                    e.SuppressKeyPress = False
+                    e.Handled = True
+                End If
                 Select Case e.KeyCode
                     Case Keys.Left
                         MoveCaret(If(SelStart <> SelEnd And Not e.Shift, SelStart, Math.Max(0, Caret - If(Caret >= 2 AndAlso Doc.Text.Substring(Caret - 2, 2) = vbCrLf, 2, 1))), e.Shift)
@@ -893,6 +993,7 @@ Namespace SciLexer
                     Case Keys.Back
                         If SelStart = SelEnd And Caret > 0 Then SetSelection(Caret, Caret - If(Caret >= 2 AndAlso Doc.Text.Substring(Caret - 2, 2) = vbCrLf, 2, 1), False)
                         ReplaceSelection("")
+                        If AutoList.Visible And Caret >= AutoStart Then FilterList()
                     Case Keys.Tab : Indent(e.Shift)
                     Case Keys.A : If e.Control Then SetSelection(0, Length, False) Else e.Handled = False
                     Case Keys.C : If e.Control Then CopyText(SelectedText()) Else e.Handled = False
@@ -925,6 +1026,7 @@ Namespace SciLexer
                     Notify(SCN_CHARADDED, Caret, 10)
                 Else
                     ReplaceSelection(c, True)
+                    If AutoList.Visible Then FilterList()
                     Notify(SCN_CHARADDED, Caret, AscW(c))
                 End If
             Finally
@@ -940,6 +1042,8 @@ Namespace SciLexer
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             Focus()
+            AutoList.Visible = False
+            CallTip.Visible = False
             BeginOperation()
             Try
                 Dim Position As Integer = PositionFromPoint(e.Location)

@@ -82,6 +82,31 @@ Public MustInherit Class EditorTest
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Types Text into the editor, a key down, its character and the key up for each.</summary>
+    Protected Sub Type(ByVal Text As String)
+        For Each c As Char In Text
+            Dim Key As New IntPtr(If(c = vbCr, Keys.Enter, If(Char.IsLetterOrDigit(c), AscW(Char.ToUpperInvariant(c)), Keys.None)))
+            Win32.SendMessage(Constant.sci, &H100, Key, IntPtr.Zero)
+            Win32.SendMessage(Constant.sci, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
+            Win32.SendMessage(Constant.sci, &H101, Key, IntPtr.Zero)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Presses KeyData in the editor: Form1's ProcessCmdKey sees it first, as in the message loop,
+    ''' and unless it takes the key the editor gets it.
+    ''' </summary>
+    Protected Sub Press(ByVal KeyData As Keys)
+        Dim Args() As Object = {Message.Create(Constant.sci, &H100, New IntPtr(KeyData And Keys.KeyCode), IntPtr.Zero), KeyData}
+        If CBool(GetType(Form1).GetMethod("ProcessCmdKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Editor, Args)) Then Return
+        If KeyData = Keys.Space Then
+            Type(" ")
+        Else
+            Win32.SendMessage(Constant.sci, &H100, New IntPtr(KeyData And Keys.KeyCode), IntPtr.Zero)
+            Win32.SendMessage(Constant.sci, &H101, New IntPtr(KeyData And Keys.KeyCode), IntPtr.Zero)
+        End If
+    End Sub
+
     ''' <summary>Sends the editor on screen a message, as Form1 does.</summary>
     Protected Function Sci(ByVal Msg As Integer, Optional ByVal wParam As Integer = 0, Optional ByVal lParam As Integer = 0) As Integer
         Return Form1.SendMessage(Constant.sci, Msg, wParam, lParam)

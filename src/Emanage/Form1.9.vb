@@ -79,7 +79,7 @@ Partial Public Class Form1
     Private Sub MenuControlSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuControlSave.Click
         FileSave()
     End Sub
-    Private Sub PreferencesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PreferencesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreferencesToolStripMenuItem.Click
         ' Show(owner) throws on a form that is already visible, so the form is hidden first; a
         ' second click re-shows it instead of failing.
         Preferences.Visible = False
@@ -115,7 +115,7 @@ Partial Public Class Form1
         ' change, as in the full screen handlers.
         LinesOnScreen = SendMessage(sci, SCI_LINESONSCREEN, 0, 0)
     End Sub
-    Private Sub StyleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StyleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StyleToolStripMenuItem.Click
         Style.Visible = False
         Style.Show(Me)
     End Sub

@@ -69,7 +69,7 @@ Partial Public Class Form1
         Pointer = SendMessage(sci, SciMsg.SCI_GETDOCPOINTER, 0, 0)
         SendMessage(sci, SciMsg.SCI_AUTOCSETIGNORECASE, 1, 0)
 
-        EditorFontName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Mirevik++", "EditorFontName", Nothing)
+        EditorFontName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "EditorFontName", Nothing)
 
         AutocompletionApi()
         Highlight("", "")
@@ -112,7 +112,7 @@ Partial Public Class Form1
 
         'AutoCompletion
         Dim AutoCompletionValue As String
-        AutoCompletionValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Mirevik++", "AutoCompletion", Nothing)
+        AutoCompletionValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "AutoCompletion", Nothing)
         If AutoCompletionValue = 1 Then
             Preferences.EnableAutoCompletion.Checked = True
         Else
@@ -120,7 +120,7 @@ Partial Public Class Form1
         End If
 
         'Auto Completion with after
-        Dim AutoCompleteSizeChar As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Mirevik++", "AutoCompletionFromChar", Nothing)
+        Dim AutoCompleteSizeChar As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "AutoCompletionFromChar", Nothing)
         ' A missing registry value compares equal to "" in VB, so the field shows 0.
         If AutoCompleteSizeChar = "" Then
             AutoCompleteSizeChar = 0
