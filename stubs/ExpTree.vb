@@ -1,5 +1,6 @@
 ' Stand-in for the ExpTreeLib library (not to be had here): a folder tree that starts at the
-' desktop or at the file system's root and can open itself down to a folder.
+' desktop or at the file system's root, can open itself down to a folder and tells which folder
+' is selected.
 Imports System.IO
 
 Namespace ExpTreeLib
@@ -76,6 +77,13 @@ Namespace ExpTreeLib
 
         Private Sub Tree_BeforeExpand(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles Tree.BeforeExpand
             If e.Node.Nodes.Count = 1 AndAlso e.Node.Nodes(0).Tag Is Nothing Then AddFolders(e.Node)
+        End Sub
+
+        ''' <summary>Raised with the folder's path when a folder is selected.</summary>
+        Public Event ExpTreeNodeSelected(ByVal SelPath As String)
+
+        Private Sub Tree_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles Tree.AfterSelect
+            If e.Node.Tag IsNot Nothing Then RaiseEvent ExpTreeNodeSelected(CStr(e.Node.Tag))
         End Sub
 
         ''' <summary>

@@ -18,6 +18,8 @@ Public MustInherit Class EditorTest
 
     Protected Sub New()
         Directory.CreateDirectory(Folder)
+        ' Each test starts as a new user would, with no settings or lists kept.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Emanage++", False)
         Restart()
     End Sub
 
@@ -43,14 +45,17 @@ Public MustInherit Class EditorTest
 
     ''' <summary>Closes the editor with its dialogs and starts it again, as a restart does.</summary>
     Protected Sub Restart()
-        For Each Name As String In New String() {"Form1", "Find", "GotoLineForm", "Preferences", "Style"}
+        For Each Name As String In New String() {"Form1", "Find", "GotoLineForm", "Preferences", "Style", "Ftp", "Connection", "OpenWebPage"}
             DefaultForm(Name, Nothing)
         Next
         Editor = CType(DefaultForm("Form1"), Form1)
         Editor.Show()
     End Sub
 
-    ''' <summary>Runs Job; each message box it shows is answered with Answer, its text kept in Messages.</summary>
+    ''' <summary>
+    ''' Runs Job; each message box it shows is answered with Answer, its text kept in Messages, and
+    ''' each file or folder dialog is cancelled.
+    ''' </summary>
     Protected Sub Answering(ByVal Job As Action, Optional ByVal Answer As DialogResult = DialogResult.OK)
         Using Closer As New Timer With {.Interval = 50}
             AddHandler Closer.Tick, Sub()
@@ -58,6 +63,8 @@ Public MustInherit Class EditorTest
                                             If Box.GetType().Name = "MessageBoxForm" Then
                                                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
                                                 Box.DialogResult = Answer
+                                            ElseIf Box.GetType().Name = "DialogForm" Then
+                                                Box.DialogResult = DialogResult.Cancel
                                             End If
                                         Next
                                     End Sub

@@ -197,7 +197,7 @@ Partial Public Class Form1
             End If
         End If
     End Sub
-    Public Sub FavoritesDirs(sender As Object, e As EventArgs)
+    Public Sub FavoritesDirs(sender As Object, e As EventArgs) Handles AddToFavoritesToolStripMenuItem.Click
         If sender.ToString = "Add to Favorites" Then
             FolderBrowserDialog1.ShowDialog()
             ' The dialog result is not checked. Only an existing SelectedPath is saved.

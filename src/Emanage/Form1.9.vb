@@ -86,7 +86,7 @@ Partial Public Class Form1
         Preferences.Show(Me)
     End Sub
 
-    Private Sub OpenWebPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenWebPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenWebPageToolStripMenuItem.Click
         OpenWebPage.Show(Me)
     End Sub
     Private Sub FindNextPasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindNextPasteToolStripMenuItem.Click
@@ -387,6 +387,20 @@ L0:
         ' The item's ToolTipText is passed to FileOpen as the path; at least one item must be
         ' selected.
         FileOpen(ListView1.SelectedItems(0).ToolTipText)
+    End Sub
+    Private Sub ExpTree1_ExpTreeNodeSelected(ByVal SelPath As String) Handles ExpTree1.ExpTreeNodeSelected
+        ' The selected folder's files fill ListView1: the name as the item's text and the full
+        ' path as its ToolTipText, which ListView1_DoubleClick opens.
+        Try
+            ListView1.Items.Clear()
+            Dim Files() As String = System.IO.Directory.GetFiles(SelPath)
+            Array.Sort(Files, StringComparer.OrdinalIgnoreCase)
+            For Each FileName As String In Files
+                ListView1.Items.Add(New ListViewItem(System.IO.Path.GetFileName(FileName)) With {.ToolTipText = FileName})
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message.ToString & " [64]")
+        End Try
     End Sub
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
     End Sub
