@@ -79,6 +79,7 @@ Namespace SciLexer
         Private Depth As Integer
         Private UiPending As Boolean
         Private Dragging As Boolean
+        Private SkipReturn As Boolean
 
         Public Sub New()
             SetStyle(ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
@@ -957,21 +958,18 @@ Namespace SciLexer
                 If e.KeyCode = Keys.Escape And (AutoList.Visible Or CallTip.Visible) Then
                     AutoList.Visible = False
                     CallTip.Visible = False
-                    e.SuppressKeyPress = True
                     Return
                 End If
                 If AutoList.Visible Then
-                    e.SuppressKeyPress = True
                     Select Case e.KeyCode
                         Case Keys.Up, Keys.Down
                             AutoList.SelectedIndex = Math.Max(0, Math.Min(AutoList.Items.Count - 1, AutoList.SelectedIndex + If(e.KeyCode = Keys.Up, -1, 1)))
                             Return
                         Case Keys.Enter, Keys.Tab
+                            SkipReturn = e.KeyCode = Keys.Enter
                             CompleteList()
                             Return
                     End Select
-                    e.SuppressKeyPress = False
-                    e.Handled = True
                 End If
                 Select Case e.KeyCode
                     Case Keys.Left
@@ -1006,7 +1004,6 @@ Namespace SciLexer
                     Case Else
                         e.Handled = False
                 End Select
-                If e.Handled Then e.SuppressKeyPress = True
             Finally
                 EndOperation()
             End Try
@@ -1016,6 +1013,13 @@ Namespace SciLexer
             MyBase.OnKeyPress(e)
             If e.Handled Then Return
             Dim c As Char = e.KeyChar
+            ' The character of an Enter that chose from the list is not typed. Keys are not
+            ' suppressed at KeyDown: the characters SendKeys delivers under Mono come after all of
+            ' its key downs.
+            If c = vbCr And SkipReturn Then
+                SkipReturn = False
+                Return
+            End If
             If c <> vbCr And c <> vbLf And (AscW(c) < 32 Or AscW(c) = 127) Then Return
             e.Handled = True
             BeginOperation()

@@ -101,17 +101,15 @@ Public MustInherit Class EditorTest
 
     ''' <summary>
     ''' Presses KeyData in the editor: Form1's ProcessCmdKey sees it first, as in the message loop,
-    ''' and unless it takes the key the editor gets it.
+    ''' and unless it takes the key the editor gets it, with the character Typed if there is one.
     ''' </summary>
-    Protected Sub Press(ByVal KeyData As Keys)
-        Dim Args() As Object = {Message.Create(Constant.sci, &H100, New IntPtr(KeyData And Keys.KeyCode), IntPtr.Zero), KeyData}
+    Protected Sub Press(ByVal KeyData As Keys, Optional ByVal Typed As String = "")
+        Dim Key As New IntPtr(KeyData And Keys.KeyCode)
+        Dim Args() As Object = {Message.Create(Constant.sci, &H100, Key, IntPtr.Zero), KeyData}
         If CBool(GetType(Form1).GetMethod("ProcessCmdKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Editor, Args)) Then Return
-        If KeyData = Keys.Space Then
-            Type(" ")
-        Else
-            Win32.SendMessage(Constant.sci, &H100, New IntPtr(KeyData And Keys.KeyCode), IntPtr.Zero)
-            Win32.SendMessage(Constant.sci, &H101, New IntPtr(KeyData And Keys.KeyCode), IntPtr.Zero)
-        End If
+        Win32.SendMessage(Constant.sci, &H100, Key, IntPtr.Zero)
+        If Typed <> "" Then Win32.SendMessage(Constant.sci, &H102, New IntPtr(AscW(Typed)), IntPtr.Zero)
+        Win32.SendMessage(Constant.sci, &H101, Key, IntPtr.Zero)
     End Sub
 
     ''' <summary>Sends the editor on screen a message, as Form1 does.</summary>

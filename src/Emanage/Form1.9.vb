@@ -150,7 +150,7 @@ Partial Public Class Form1
 
     Private Sub DeleteBookmarkedLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
-    Private Sub StartRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StartRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartRecordingToolStripMenuItem.Click
         Try
             ' The macro list and the explorer share one panel; Label1 and the visibility of Macro
             ' and SplitContainer1 pick which one is shown.
@@ -174,7 +174,7 @@ Partial Public Class Form1
             MsgBox(ex.Message & " [63]")
         End Try
     End Sub
-    Private Sub StopRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StopRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopRecordingToolStripMenuItem.Click
         MacroStart = False
         StartRecordingToolStripMenuItem.Enabled = True
         ContinueRecordingToolStripMenuItem.Enabled = True
@@ -183,7 +183,7 @@ Partial Public Class Form1
         PlaybackToolStripMenuItem.Enabled = True
         SendEditor(2079, 0, 0)
     End Sub
-    Private Sub PlaybackToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PlaybackToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlaybackToolStripMenuItem.Click
         ' BreakNotify stays True for the whole replay and is cleared only after the last key is
         ' queued.
         BreakNotify = True
@@ -244,7 +244,7 @@ Partial Public Class Form1
         SendEditor(2079, 0, 0)
         BreakNotify = False
     End Sub
-    Private Sub ContinueRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ContinueRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContinueRecordingToolStripMenuItem.Click
         ' Same state as Start Recording, except the list is not cleared and the panel contents are
         ' not switched.
         MacroStart = True
