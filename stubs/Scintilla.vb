@@ -31,10 +31,16 @@ Namespace SciLexer
         End Class
 
         <StructLayout(LayoutKind.Sequential)> _
-        Private Structure Notification
+        Private Structure Header
             Public hwndFrom As IntPtr
             Public idFrom As IntPtr
             Public code As Integer
+        End Structure
+
+        ''' <summary>SCNotification: the header is a structure of its own, so its padding comes before position.</summary>
+        <StructLayout(LayoutKind.Sequential)> _
+        Private Structure Notification
+            Public nmhdr As Header
             Public position As Integer
             Public ch As Integer
             Public modifiers As Integer
@@ -274,7 +280,7 @@ Namespace SciLexer
 
         Private Sub Notify(ByVal Code As Integer, Optional ByVal Position As Integer = 0, Optional ByVal Ch As Integer = 0, Optional ByVal ModificationType As Integer = 0, Optional ByVal ChangeLength As Integer = 0, Optional ByVal LinesAdded As Integer = 0, Optional ByVal Margin As Integer = 0)
             If Parent Is Nothing Then Return
-            Dim n As New Notification With {.hwndFrom = Handle, .code = Code, .position = Position, .ch = Ch, .modificationType = ModificationType, .length = ChangeLength, .linesAdded = LinesAdded, .margin = Margin, .line = LineFromPosition(Position)}
+            Dim n As New Notification With {.nmhdr = New Header With {.hwndFrom = Handle, .code = Code}, .position = Position, .ch = Ch, .modificationType = ModificationType, .length = ChangeLength, .linesAdded = LinesAdded, .margin = Margin, .line = LineFromPosition(Position)}
             Dim Buffer As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(GetType(Notification)))
             Try
                 Marshal.StructureToPtr(n, Buffer, False)
@@ -701,6 +707,7 @@ Namespace SciLexer
                     Invalidate()
                 Case 2243 : Return If(wi >= 0 And wi < MarginWidths.Length, MarginWidths(wi), 0)
                 Case 2276 : Return CInt(ReadString(lp).Length * CharWidth)
+                Case 2279 : Return LineHeight ' TEXTHEIGHT
                 Case 2287 : TargetStart = SelStart : TargetEnd = SelEnd
                 Case 2288 : LinesJoin()
                 Case 2289 : LinesSplit(If(wi > 0, wi, ClientSize.Width - TextLeft))

@@ -12,7 +12,7 @@ Public Class CompletionJobsTests
     ''' <summary>Sets Settings > Preferences as a user does and opens an empty .php file.</summary>
     Private Sub StartPhp(ByVal Completion As Boolean, ByVal FromCharacter As String)
         Editor.PreferencesToolStripMenuItem.PerformClick()
-        Dim Settings As Preferences = CType(DefaultForm("Preferences"), Preferences)
+        Dim Settings As Preferences = DefaultForm(Of Preferences)()
         Settings.EnableAutoCompletion.Checked = Completion
         Settings.AutoCompletionFromChar.SelectedItem = FromCharacter
         Editor.FileOpen(MakeFile("page.php", ""))
@@ -26,7 +26,7 @@ Public Class CompletionJobsTests
     Public Sub PreferencesAreKeptAfterARestart()
         StartPhp(True, "2")
         Restart()
-        Dim Settings As Preferences = CType(DefaultForm("Preferences"), Preferences)
+        Dim Settings As Preferences = DefaultForm(Of Preferences)()
         Assert.True(Settings.EnableAutoCompletion.Checked)
         Assert.Equal("2", Settings.AutoCompletionFromChar.Text)
     End Sub
@@ -96,7 +96,7 @@ Public Class CompletionJobsTests
     <Fact>
     Public Sub StyleListsTheFontsAndThePickedOneIsKeptAfterARestart()
         Editor.StyleToolStripMenuItem.PerformClick()
-        Dim Fonts As ComboBox = CType(DefaultForm("Style"), Style).ComboBoxFonts
+        Dim Fonts As ComboBox = DefaultForm(Of Style)().ComboBoxFonts
         Assert.Contains(FontFamily.GenericMonospace.Name, Fonts.Items.Cast(Of String)())
         ' Highlight hands the name over in a byte array without a NUL after it, so the name picked
         ' is one whose length leaves padding after it.

@@ -7,11 +7,15 @@ Public Class EditJobsTests
     Inherits EditorTest
 
     Private Const WM_LBUTTONDOWN As Integer = &H201, WM_CHAR As Integer = &H102
-    Private Const SCI_GETLINEINDENTATION As Integer = 2127, SCI_GETMARGINWIDTHN As Integer = 2243
+    Private Const SCI_GETLINEINDENTATION As Integer = 2127, SCI_GETMARGINWIDTHN As Integer = 2243, SCI_TEXTHEIGHT As Integer = 2279
     Private Const SCI_GETWRAPMODE As Integer = 2269, SCI_GETZOOM As Integer = 2374
 
-    ''' <summary>Presses the left button at x, y in the editor, as a click does.</summary>
-    Private Sub ClickEditor(ByVal x As Integer, ByVal y As Integer)
+    ''' <summary>Presses the left button in the editor's margin Margin beside Line, as a click does.</summary>
+    Private Sub ClickMargin(ByVal Margin As Integer, ByVal Line As Integer)
+        Dim x As Integer = 4, y As Integer = Line * Sci(SCI_TEXTHEIGHT) + 2
+        For i As Integer = 0 To Margin - 1
+            x += Sci(SCI_GETMARGINWIDTHN, i)
+        Next
         Win32.SendMessage(Constant.sci, WM_LBUTTONDOWN, New IntPtr(1), New IntPtr(y << 16 Or x))
     End Sub
 
@@ -148,9 +152,8 @@ Public Class EditJobsTests
     <Fact>
     Public Sub BookmarksToggleJumpInvertAndClear()
         Editor.FileOpen(MakeFile("a.txt", "l0" & vbCrLf & "l1" & vbCrLf & "l2" & vbCrLf & "l3"))
-        Sci(Constant.SCI_GOTOLINE, 2)
         Editor.ToggleBookmarkToolStripMenuItem1.PerformClick()
-        ClickEditor(Sci(SCI_GETMARGINWIDTHN, 0) + 4, 2)
+        ClickMargin(1, 2)
         Assert.True(Marked(0) And Marked(2))
         Sci(Constant.SCI_GOTOLINE, 1)
         Editor.NextBookmarkToolStripMenuItem1.PerformClick()
@@ -183,14 +186,14 @@ Public Class EditJobsTests
 
     <Fact>
     Public Sub FoldAllUnfoldAllAndTheFoldMarginFoldBraceBlocks()
-        Editor.FileOpen(MakeFile("a.php", "if (a) {" & vbCrLf & "b();" & vbCrLf & "}"))
+        Editor.FileOpen(MakeFile("a.php", "x" & vbCrLf & "if (a) {" & vbCrLf & "b();" & vbCrLf & "}"))
         Editor.FoldAllToolStripMenuItem.PerformClick()
-        Assert.Equal(0, Sci(Constant.SCI_GETFOLDEXPANDED, 0))
-        Assert.Equal(1, Sci(Constant.SCI_GETFOLDEXPANDED, 1))
+        Assert.Equal(0, Sci(Constant.SCI_GETFOLDEXPANDED, 1))
+        Assert.Equal(1, Sci(Constant.SCI_GETFOLDEXPANDED, 2))
         Editor.UnfoldAllToolStripMenuItem.PerformClick()
-        Assert.Equal(1, Sci(Constant.SCI_GETFOLDEXPANDED, 0))
-        ClickEditor(Sci(SCI_GETMARGINWIDTHN, 0) + Sci(SCI_GETMARGINWIDTHN, 1) + 4, 2)
-        Assert.Equal(0, Sci(Constant.SCI_GETFOLDEXPANDED, 0))
+        Assert.Equal(1, Sci(Constant.SCI_GETFOLDEXPANDED, 1))
+        ClickMargin(2, 1)
+        Assert.Equal(0, Sci(Constant.SCI_GETFOLDEXPANDED, 1))
     End Sub
 
     <Fact>

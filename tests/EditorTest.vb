@@ -24,31 +24,35 @@ Public MustInherit Class EditorTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        DefaultForm("Form1", Nothing)
+        DisposeDefaultForm("Form1")
         Directory.Delete(Folder, True)
     End Sub
 
-    ''' <summary>Reads My.Forms.Name, or disposes it when Value is Nothing.</summary>
-    Protected Shared Function DefaultForm(ByVal Name As String, Optional ByVal Value As Object = 0) As Form
+    ''' <summary>The program's own instance of the form T (My.Forms.T), made when there is none.</summary>
+    Protected Shared Function DefaultForm(Of T As Form)() As T
         Dim Forms As Object = FormsProperty.GetValue(Nothing)
-        Dim Member As PropertyInfo = Forms.GetType().GetProperty(Name)
-        If Value Is Nothing Then Member.SetValue(Forms, Nothing) Else Return CType(Member.GetValue(Forms), Form)
-        Return Nothing
+        Return CType(Forms.GetType().GetProperty(GetType(T).Name).GetValue(Forms), T)
     End Function
+
+    ''' <summary>Closes and disposes My.Forms.Name.</summary>
+    Private Shared Sub DisposeDefaultForm(ByVal Name As String)
+        Dim Forms As Object = FormsProperty.GetValue(Nothing)
+        Forms.GetType().GetProperty(Name).SetValue(Forms, Nothing)
+    End Sub
 
     ''' <summary>The program's Find and Replace dialog.</summary>
     Protected ReadOnly Property Finder As Find
         Get
-            Return CType(DefaultForm("Find"), Find)
+            Return DefaultForm(Of Find)()
         End Get
     End Property
 
     ''' <summary>Closes the editor with its dialogs and starts it again, as a restart does.</summary>
     Protected Sub Restart()
         For Each Name As String In New String() {"Form1", "Find", "GotoLineForm", "Preferences", "Style", "Ftp", "Connection", "OpenWebPage"}
-            DefaultForm(Name, Nothing)
+            DisposeDefaultForm(Name)
         Next
-        Editor = CType(DefaultForm("Form1"), Form1)
+        Editor = DefaultForm(Of Form1)()
         Editor.Show()
     End Sub
 

@@ -24,7 +24,7 @@ Public Class NetworkJobsTests
     ''' <summary>Fills the Site Manager's six fields and saves the site.</summary>
     Private Sub SaveSite(ByVal ParamArray Values() As String)
         Editor.SiteManagerToolStripMenuItem.PerformClick()
-        Dim Manager As Ftp = CType(DefaultForm("Ftp"), Ftp)
+        Dim Manager As Ftp = DefaultForm(Of Ftp)()
         For i As Integer = 0 To 5
             Manager.Fields(i).Text = Values(i)
         Next
@@ -48,7 +48,7 @@ Public Class NetworkJobsTests
                                        Context.Response.Close()
                                    End Sub, Nothing)
             Editor.OpenWebPageToolStripMenuItem.PerformClick()
-            Dim Dialog As OpenWebPage = CType(DefaultForm("OpenWebPage"), OpenWebPage)
+            Dim Dialog As OpenWebPage = DefaultForm(Of OpenWebPage)()
             Dialog.ComboBoxUrl.Text = "http://127.0.0.1:" & Port & "/page.html"
             Dialog.OpenUrl.PerformClick()
             Assert.Equal("127.0.0.1:" & Port & "-page.html", Editor.TabControl1.SelectedTab.Text)
@@ -65,7 +65,7 @@ Public Class NetworkJobsTests
         SaveSite("second", "127.0.0.1:21", "u", "p", Folder, "/")
         Restart()
         Editor.SiteManagerToolStripMenuItem.PerformClick()
-        Dim Manager As Ftp = CType(DefaultForm("Ftp"), Ftp)
+        Dim Manager As Ftp = DefaultForm(Of Ftp)()
         Assert.Equal({"second", "first"}, Manager.SiteName.Items.Cast(Of String)().ToArray())
         Assert.Equal({"second", "first"}, Names(Editor.FileUploadMenu.DropDownItems))
         Assert.Contains("first", Names(Editor.UploadToolStripMenuItem.DropDownItems))
@@ -106,7 +106,7 @@ Public Class NetworkJobsTests
                 Assert.Contains(" Out of Path " & Local, Messages.Single())
                 SaveSite("wrong", "127.0.0.1:" & Port, "ed", "nope", Folder, "/web")
                 Editor.FileUploadMenu.DropDownItems(0).PerformClick()
-                Dim Failed As Connection = CType(DefaultForm("Connection"), Connection)
+                Dim Failed As Connection = DefaultForm(Of Connection)()
                 Assert.True(Failed.Visible)
                 Assert.Equal("wrong", Failed.Text)
             Finally

@@ -167,7 +167,7 @@ Public Class SearchJobsTests
     Public Sub GoToLineMovesTheCaretToTheLineTyped()
         Editor.FileOpen(MakeFile("s.txt", "1" & vbCrLf & "2" & vbCrLf & "3"))
         Editor.GotoLineToolStripMenuItem.PerformClick()
-        Dim Dialog As GotoLineForm = CType(DefaultForm("GotoLineForm"), GotoLineForm)
+        Dim Dialog As GotoLineForm = DefaultForm(Of GotoLineForm)()
         Dialog.LineNo.Text = "3"
         Dialog.Button1.PerformClick()
         Assert.Equal(6, Sci(Constant.SCI_GETCURRENTPOS))
