@@ -103,4 +103,42 @@ Public Class FileJobsTests
         Editor.RecentFilesToolStripMenuItem.PerformClick()
         Assert.Equal("1: " & FileName, Editor.RecentFilesToolStripMenuItem.DropDownItems(0).Text)
     End Sub
+    <Fact>
+    Public Sub ExitEndsTheEditorAndTheNextStartReopensItsFiles()
+        Editor.FileOpen(MakeFile("first.txt", "first text"))
+        Editor.FileOpen(MakeFile("gone.txt", "deleted before the next start"))
+        Editor.FileOpen(MakeFile("second.txt", "second text"))
+        Sci(Constant.SCI_GOTOPOS, 3)
+        ExitEditor()
+        Assert.Empty(Messages)
+        Assert.True(Editor.IsDisposed)
+        File.Delete(Path.Combine(Folder, "gone.txt"))
+        Restart()
+        Assert.Equal(New String() {"first.txt", "second.txt"}, Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text))
+        Assert.Equal("second text", Editor.GetText())
+        Assert.Equal(3, Sci(Constant.SCI_GETCURRENTPOS))
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksForModifiedFilesAndCancelKeepsTheEditorOpen()
+        Dim FileName As String = MakeFile("a.txt", "one")
+        Editor.FileOpen(FileName)
+        TypeText("new ")
+        ExitEditor(DialogResult.Cancel)
+        Assert.Equal("Save File ""a.txt""?", Messages.Single())
+        Assert.False(Editor.IsDisposed)
+        Assert.Equal(2, Editor.TabControl1.TabCount)
+        ExitEditor(DialogResult.Yes)
+        Assert.True(Editor.IsDisposed)
+        Assert.Equal("new one", File.ReadAllText(FileName))
+    End Sub
+
+    ''' <summary>
+    ''' File > Exit, each question answered with Answer; the quit message that Application.Exit posts is
+    ''' taken from the queue, as the program's message loop takes it.
+    ''' </summary>
+    Private Sub ExitEditor(Optional ByVal Answer As DialogResult = DialogResult.OK)
+        Answering(Sub() Editor.EXITToolStripMenuItem1.PerformClick(), Answer)
+        Paint()
+    End Sub
 End Class

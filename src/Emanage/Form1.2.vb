@@ -319,7 +319,7 @@ Partial Public Class Form1
             Dim FileItem As Integer
             For Each page As TabPage In TabControl1.TabPages
                 ' Only tabs with a path in the tooltip are kept, which leaves out untitled tabs.
-                If page.ToolTipText.Contains(":") Then
+                If page.ToolTipText <> "" Then
                     FileItem = FileItem + 1
                     If FileItem = 1 Then
                         FileHistory = page.ToolTipText

@@ -261,6 +261,8 @@ Partial Public Class Form1
         End Try
     End Sub
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Application.Exit below raises FormClosing again; the closing code has run by then.
+        If e IsNot Nothing AndAlso e.CloseReason = CloseReason.ApplicationExitCall Then Exit Sub
         Try
             SaveFileHistory()
             Dim Index As Integer
@@ -282,7 +284,7 @@ Partial Public Class Form1
                     ' Cancel stops the exit and skips the remaining tabs; files already saved in
                     ' this loop stay saved.
                     If UserInput = DialogResult.Cancel Then
-                        e.Cancel = True
+                        If e IsNot Nothing Then e.Cancel = True
                         Exit Sub
                     End If
                 End If
