@@ -58,17 +58,25 @@ Public MustInherit Class EditorTest
 
     ''' <summary>
     ''' Runs Job; each message box it shows is answered with Answer, its text kept in Messages, and
-    ''' each file or folder dialog is cancelled.
+    ''' each file or folder dialog is cancelled, or, given SaveAs, a file dialog is given that name.
     ''' </summary>
-    Protected Sub Answering(ByVal Job As Action, Optional ByVal Answer As DialogResult = DialogResult.OK)
+    Protected Sub Answering(ByVal Job As Action, Optional ByVal Answer As DialogResult = DialogResult.OK, Optional ByVal SaveAs As String = Nothing)
+        Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Named As New List(Of Form)
         Using Closer As New Timer With {.Interval = 50}
             AddHandler Closer.Tick, Sub()
                                         For Each Box As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                             If Box.GetType().Name = "MessageBoxForm" Then
-                                                Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+                                                Messages.Add(CStr(Box.GetType().GetField("msgbox_text", Hidden).GetValue(Box)))
                                                 Box.DialogResult = Answer
-                                            ElseIf Box.GetType().Name = "DialogForm" Then
+                                            ElseIf Box.GetType().Name = "DialogForm" And SaveAs Is Nothing Then
                                                 Box.DialogResult = DialogResult.Cancel
+                                            ElseIf Box.GetType().Name = "DialogForm" And Box.Visible And Not Named.Contains(Box) Then
+                                                ' The dialog's own button, clicked from its loop: its overwrite question comes on a later tick.
+                                                Named.Add(Box)
+                                                Dim Dialog As Object = Box.GetType().GetField("owner", Hidden).GetValue(Box)
+                                                CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(Dialog), ComboBox).Text = SaveAs
+                                                Box.BeginInvoke(New Action(AddressOf CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(Dialog), Button).PerformClick))
                                             End If
                                         Next
                                     End Sub

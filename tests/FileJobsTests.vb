@@ -37,17 +37,48 @@ Public Class FileJobsTests
     End Sub
 
     <Fact>
-    Public Sub SaveAllWritesEveryModifiedTab()
+    Public Sub SaveAllWritesEveryModifiedTabAndNamesTheUntitledOne()
         Dim First As String = MakeFile("first.txt", "1")
         Dim Second As String = MakeFile("second.txt", "2")
         Editor.FileOpen(First)
         TypeText("a")
         Editor.FileOpen(Second)
         TypeText("b")
-        Editor.FileOpen(First)
-        Editor.ToolStripSaveAll.PerformClick()
+        Editor.ToolStripButtonNew.PerformClick()
+        TypeText("c")
+        Editor.FileOpen(Second)
+        Answering(Sub() Editor.ToolStripSaveAll.PerformClick(), SaveAs:=Path.Combine(Folder, "third.txt"))
+        Assert.Empty(Messages)
         Assert.Equal("a1", File.ReadAllText(First))
         Assert.Equal("b2", File.ReadAllText(Second))
+        Assert.Equal("c", File.ReadAllText(Path.Combine(Folder, "third.txt")))
+        Assert.Equal("third.txt", Editor.TabControl1.TabPages(3).Text)
+        Assert.Equal("ANSI", Editor.GetFileEncoding(Second))
+        Assert.False(Editor.ToolStripSaveAll.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub SaveACopyAsWritesTheTabsTextInItsEncodingAndKeepsTheTab()
+        Dim FileName As String = MakeFile("a.txt", "abc")
+        Editor.FileOpen(FileName)
+        Editor.UTF8ToolStripMenuItem.PerformClick()
+        Answering(Sub() Editor.SaveACopyAsToolStripMenuItem.PerformClick(), SaveAs:=Path.Combine(Folder, "copy.txt"))
+        Assert.Empty(Messages)
+        Assert.Equal(New Byte() {&HEF, &HBB, &HBF, 97, 98, 99}, File.ReadAllBytes(Path.Combine(Folder, "copy.txt")))
+        Assert.Equal(FileName, Editor.Text)
+    End Sub
+
+    <Fact>
+    Public Sub RenameWritesTheFileUnderTheNewNameAndKeepsItUnderItsOwn()
+        Dim FileName As String = MakeFile("a.txt", "one")
+        Editor.FileOpen(FileName)
+        TypeText("new ")
+        Answering(Sub() Editor.RenameToolStripMenuItem1.PerformClick(), SaveAs:=FileName)
+        Assert.Equal("new one", File.ReadAllText(FileName))
+        Answering(Sub() Editor.RenameToolStripMenuItem1.PerformClick(), SaveAs:=Path.Combine(Folder, "b.txt"))
+        Assert.False(File.Exists(FileName))
+        Assert.Equal("new one", File.ReadAllText(Path.Combine(Folder, "b.txt")))
+        Assert.Equal("b.txt", Editor.TabControl1.SelectedTab.Text)
     End Sub
 
     <Fact>
@@ -93,6 +124,9 @@ Public Class FileJobsTests
         Editor.UCSLittleToolStripMenuItem.PerformClick()
         Editor.ToolStripButtonSave.PerformClick()
         Assert.Equal(New Byte() {&HFF, &HFE, 97, 0, 98, 0, 99, 0}, File.ReadAllBytes(FileName))
+        Editor.ANSIToolStripMenuItem.PerformClick()
+        Editor.ToolStripButtonSave.PerformClick()
+        Assert.Equal(New Byte() {97, 98, 99}, File.ReadAllBytes(FileName))
     End Sub
 
     <Fact>
@@ -102,6 +136,12 @@ Public Class FileJobsTests
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "RecentFiles", FileName)
         Editor.RecentFilesToolStripMenuItem.PerformClick()
         Assert.Equal("1: " & FileName, Editor.RecentFilesToolStripMenuItem.DropDownItems(0).Text)
+        File.Delete(FileName)
+        Answering(Sub() Editor.RecentFilesToolStripMenuItem.DropDownItems(0).PerformClick(), DialogResult.Yes)
+        Assert.Equal(FileName & " doesn't exist. Create it?", Messages.Single())
+        Assert.Empty(File.ReadAllBytes(FileName))
+        Assert.Equal(FileName, Editor.Text)
+        Assert.True(String.IsNullOrEmpty(Editor.GetText()))
     End Sub
     <Fact>
     Public Sub ExitEndsTheEditorAndTheNextStartReopensItsFiles()

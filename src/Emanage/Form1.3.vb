@@ -198,18 +198,18 @@ Partial Public Class Form1
         Try
 
             ' Blank text is not written when message 2182 returns non-zero, and the result stays
-            ' False. Trim strips spaces, not tabs or line breaks.
-            If Trim(FileString) = "" And SendMessage(Constant.sci, 2182, 0, 0) <> 0 Then
+            ' False. Trim strips spaces, not tabs or line breaks. Nothing makes an empty file.
+            If FileString IsNot Nothing And Trim(FileString) = "" And SendMessage(Constant.sci, 2182, 0, 0) <> 0 Then
                 Exit Function
             End If
 
             BreakNotify = True
 
             If FileEncoding = "ANSI" Then
-                ' Characters missing from the ANSI code page are replaced when written.
-                Dim objStreamWriter As StreamWriter = New StreamWriter(FileName, False, System.Text.Encoding.GetEncoding(0))
-                objStreamWriter.Write(FileString)
-                objStreamWriter.Close()
+                ' Characters missing from the ANSI code page are replaced when written. The bytes are
+                ' written alone: a StreamWriter would put a byte order mark before them where the
+                ' code page is UTF-8.
+                File.WriteAllBytes(FileName, System.Text.Encoding.GetEncoding(0).GetBytes(FileString))
                 FileSaveEncoding = True
                 ' SaveDone = 1 records that a write completed. FileSave sets it to 0 when its
                 ' dialog is cancelled.
@@ -299,7 +299,7 @@ Partial Public Class Form1
 
                             TimerFileStamp.Enabled = False
 
-                            Dim FileEncoding As String = GetFileEncoding(TabControl1.SelectedTab.Text)
+                            Dim FileEncoding As String = GetFileEncoding(TabControl1.TabPages.Item(TabIndex).Text)
                             If FileEncoding = "" Then
                                 MsgBox("Can get file format.")
                             End If
@@ -312,6 +312,9 @@ Partial Public Class Form1
                             SaveStamp(SaveFileDialog1.FileName, FileEncoding)
                             TimerFileStamp.Enabled = True
 
+                            ' The tab saved may not be the selected one, which the save point's
+                            ' notice would mark saved; its own mark is cleared below.
+                            BreakNotify = True
                             SendMessage(Constant.sci, 2014, 0, 0)
                             ' ImageIndex 1 marks a tab with unsaved changes, and setting 0 clears
                             ' the mark. SaveAllStatus enables Save All while any tab still has 1.
@@ -334,6 +337,7 @@ Partial Public Class Form1
                         SaveStamp(TabControl1.TabPages.Item(TabIndex).ToolTipText, FileEncoding)
                         TimerFileStamp.Enabled = True
 
+                        BreakNotify = True
                         SendMessage(Constant.sci, 2014, 0, 0)
                         TabControl1.TabPages.Item(TabIndex).ImageIndex = 0
                         ToolStripButtonSave.Enabled = False
@@ -405,7 +409,7 @@ Partial Public Class Form1
                 End If
                 FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding)
 
-                If Not RenameFile = "" Then
+                If Not RenameFile = "" And RenameFile <> SaveFileDialog1.FileName Then
                     RemoveStamp(RenameFile)
                     File.Delete(RenameFile)
                 End If
@@ -457,9 +461,9 @@ Partial Public Class Form1
             End If
 
             If r = 1 Then
-                ' A copy takes the encoding looked up for the destination path. The tab keeps its
-                ' own path, caption and stamp.
-                Dim FileEncoding As String = GetFileEncoding(SaveFileDialog1.FileName)
+                ' A copy takes the current tab's encoding, looked up by its path or, untitled, by its
+                ' caption. The tab keeps its own path, caption and stamp.
+                Dim FileEncoding As String = GetFileEncoding(If(TabControl1.SelectedTab.ToolTipText = "", TabControl1.SelectedTab.Text, TabControl1.SelectedTab.ToolTipText))
                 If FileEncoding = "" Then
                     MsgBox("Can get file format.")
                 End If
