@@ -7,6 +7,16 @@ Namespace FlatTabControl
 
         Public Property myBackColor As Color = SystemColors.Control
 
+        ''' <summary>
+        ''' Kept, not passed on: FillToRight fills rows only where the tabs stand in several rows
+        ''' (Multiline). This strip has one row, where Windows leaves each tab its own width and lets
+        ''' clicks on the strip right of the tabs through to the parent; Mono would stretch the tabs.
+        ''' </summary>
+        Public Shadows Property SizeMode As TabSizeMode
+
+        ''' <summary>The selected page, as SelectedIndexChanged last told.</summary>
+        Private Shown As TabPage
+
         Public Shadows ReadOnly Property TabPages As TabPageList
             Get
                 Return New TabPageList(Me)
@@ -47,6 +57,34 @@ Namespace FlatTabControl
             End If
             TextRenderer.DrawText(e.Graphics, Page.Text, Font, New Rectangle(Left, Bounds.Y, Bounds.Right - Left, Bounds.Height), Color.Black, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
             MyBase.OnDrawItem(e)
+        End Sub
+
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            Shown = SelectedTab
+            MyBase.OnSelectedIndexChanged(e)
+        End Sub
+
+        ''' <summary>
+        ''' Removing the selected page changes the selection, as on Windows, also where the next page
+        ''' takes its index; Mono raises SelectedIndexChanged only when the index changes.
+        ''' </summary>
+        Protected Overrides Sub OnControlRemoved(ByVal e As ControlEventArgs)
+            MyBase.OnControlRemoved(e)
+            If e.Control Is Shown And SelectedIndex < TabCount Then OnSelectedIndexChanged(EventArgs.Empty)
+        End Sub
+
+        ''' <summary>
+        ''' Mouse buttons on the strip beside the tabs go to the parent, as the Windows control lets them
+        ''' through there.
+        ''' </summary>
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            Dim At As New Point(CInt(m.LParam.ToInt64() And &HFFFF), CInt((m.LParam.ToInt64() >> 16) And &HFFFF))
+            If m.Msg >= &H201 And m.Msg <= &H209 And Parent IsNot Nothing And Not Enumerable.Range(0, TabCount).Any(Function(i) GetTabRect(i).Contains(At)) Then
+                At = Parent.PointToClient(PointToScreen(At))
+                Win32.SendMessage(Parent.Handle, m.Msg, m.WParam, New IntPtr((At.Y << 16) Or (At.X And &HFFFF)))
+                Return
+            End If
+            MyBase.WndProc(m)
         End Sub
 
         Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)

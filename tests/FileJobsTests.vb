@@ -115,6 +115,77 @@ Public Class FileJobsTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheSelectedTabShowsTheNextFilesTitleAndEncoding()
+        Dim First As String = MakeFile("first.txt", "first text")
+        Dim Second As String = MakeFile("second.txt", "")
+        File.WriteAllBytes(Second, New Byte() {&HEF, &HBB, &HBF, 120})
+        Editor.FileOpen(First)
+        Editor.FileOpen(Second)
+        Editor.FileOpen(First)
+        Editor.CloseToolStripMenuItem1.PerformClick()
+        Assert.Equal(Second, Editor.Text)
+        Assert.Equal("UTF-8", Editor.EncodingLabel.Text)
+        Assert.Equal("x", Editor.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub DeleteFromDiskOnTheOnlyTabLeavesAnEmptyNewTab()
+        Dim FileName As String = MakeFile("gone.txt", "text")
+        Editor.FileOpen(FileName)
+        Editor.CloseAllBUTThisToolStripMenuItem.PerformClick()
+        Answering(Sub() Editor.DeleteFromDiskToolStripMenuItem.PerformClick(), DialogResult.Yes)
+        Assert.Single(Messages)
+        Assert.False(File.Exists(FileName))
+        Assert.Equal("New 1", Editor.TabControl1.TabPages.Cast(Of TabPage)().Single().Text)
+        Assert.Equal("New 1", Editor.Text)
+        Assert.True(String.IsNullOrEmpty(Editor.GetText()))
+    End Sub
+
+    <Fact>
+    Public Sub AFileDeletedOutsideIsClosedWhenItsEditorIsNotKept()
+        Dim First As String = MakeFile("first.txt", "first text")
+        Editor.FileOpen(First)
+        Editor.FileOpen(MakeFile("second.txt", "second text"))
+        File.Delete(First)
+        Editor.TimerFileStamp.Interval = 50
+        Dim Waited As Stopwatch = Stopwatch.StartNew()
+        Answering(Sub()
+                      While Editor.TabControl1.TabCount = 3 And Waited.ElapsedMilliseconds < 5000
+                          Application.DoEvents()
+                      End While
+                  End Sub, DialogResult.No)
+        Assert.Equal("The file """ & First & """ doesn't exist anymore." & vbCr & "Keep this file editor?", Messages.Single())
+        Assert.Equal(New String() {"New 1", "second.txt"}, Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text))
+        Assert.Equal("second text", Editor.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub DroppedFilesOpenEachInItsOwnTabAndSave()
+        Dim Open As String = MakeFile("open.txt", "open")
+        Dim Dropped As String = MakeFile("dropped.php", "dropped")
+        Editor.FileOpen(Open)
+        Dim Drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {Open, MakeFile("first.txt", "first"), Dropped}), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Editor, New Object() {Drop})
+        Assert.Equal(New String() {"New 1", "open.txt", "first.txt", "dropped.php"}, Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text))
+        Assert.Equal(Dropped, Editor.Text)
+        TypeText("new ")
+        Answering(Sub() Editor.ToolStripButtonSave.PerformClick())
+        Assert.Empty(Messages)
+        Assert.Equal("new dropped", File.ReadAllText(Dropped))
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickBesideTheTabsOpensANewTab()
+        Dim At As Drawing.Point = Editor.TabControl1.PointToScreen(New Drawing.Point(Editor.TabControl1.Width - 20, Editor.TabControl1.Height \ 2))
+        Process.Start("xdotool", String.Format("mousemove --sync {0} {1} click --repeat 2 --delay 80 1", At.X, At.Y)).WaitForExit()
+        Dim Waited As Stopwatch = Stopwatch.StartNew()
+        While Editor.TabControl1.TabCount = 1 And Waited.ElapsedMilliseconds < 5000
+            Application.DoEvents()
+        End While
+        Assert.Equal(2, Editor.TabControl1.TabCount)
+    End Sub
+
+    <Fact>
     Public Sub EncodingItemsDecideTheBytesThatSaveWrites()
         Dim FileName As String = MakeFile("enc.txt", "abc")
         Editor.FileOpen(FileName)

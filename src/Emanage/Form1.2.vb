@@ -486,8 +486,10 @@ jumpoverClose:
             If System.IO.File.Exists(TabControl1.SelectedTab.ToolTipText) Then
                 RemoveStamp(TabControl1.SelectedTab.ToolTipText)
                 System.IO.File.Delete(TabControl1.SelectedTab.ToolTipText)
-                TabControl1.Controls.Remove(TabControl1.SelectedTab)
-                TabControl1_Click(Nothing, Nothing)
+                ' Closed without the question to save, as FileClose closes an unmodified tab; the
+                ' last tab becomes an empty "New 1".
+                TabControl1.SelectedTab.ImageIndex = 0
+                FileClose()
             End If
         End If
     End Sub

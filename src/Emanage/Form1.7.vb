@@ -158,8 +158,8 @@ Partial Public Class Form1
                     Encoding = DetectFileEncoding(Files(idx))
                     FileString = FileOpenEncoding(Files(idx), Encoding)
 
-                    ' A tab whose tooltip holds the same full path is reused; Exit Sub then ends
-                    ' the whole drop handler, not just this file's loop.
+                    ' A tab whose tooltip holds the same full path is reused, and the drop goes on
+                    ' with the next file.
                     For Each TP As TabPage In TabControl1.TabPages
                         If TP.ToolTipText = Files(idx) Then
                             Dim Name As Integer
@@ -172,7 +172,7 @@ Partial Public Class Form1
                             TabControl1_Click(sender, e)
 
                             RestorePos()
-                            Exit Sub
+                            GoTo NextFile
                         End If
                     Next
 
@@ -206,13 +206,17 @@ Partial Public Class Form1
 
                             SendMessage(sci, SCI_SETDOCPOINTER, 0, Pointer)
                             SendMessageString(sci, SCI_SETTEXT, 0, FileString)
+                            SaveStamp(Files(idx), Encoding, -1)
                             ' Setting the save point and clearing undo makes the freshly loaded
                             ' text count as unmodified, and loading it cannot be undone.
                             SendMessage(sci, SCI_SETSAVEPOINT, 0, 0)
                             SendMessage(sci, SCI_EMPTYUNDOBUFFER, 0, 0)
                         End If
                     Next
+NextFile:
                 Next
+                SetFormTitle()
+                Highlight("", "")
                 ToolStripButtonSave.Enabled = False
                 MenuFileSave.Enabled = False
                 MenuControlSave.Enabled = False

@@ -550,12 +550,17 @@ Partial Public Class Form1
                             For Each tp As TabPage In TabControl1.TabPages
                                 If tp.ToolTipText = fstampsave(0) Then
                                     I = TabControl1.TabPages.IndexOf(tp)
-                                    TabControl1.TabPages.Remove(TabControl1.TabPages(I))
-                                    TabControl1_Click(sender, e)
+                                    ' Closed as File > Delete from Disk closes it.
+                                    TabControl1.SelectTab(I)
+                                    tp.ImageIndex = 0
+                                    FileClose()
                                 End If
                             Next tp
 
                             TimerFileStamp.Enabled = True
+                            ' The list is shorter now; the files after this one are checked on
+                            ' the next tick.
+                            Exit For
                         End If
 
 
