@@ -96,11 +96,9 @@ Public Class EditJobsTests
 
     <Fact>
     Public Sub ReindentCodeIndentsTheLinesInsideBraces()
-        Editor.FileOpen(MakeFile("a.php", "  if (a) {" & vbCrLf & "b();" & vbCrLf & "      }"))
+        Editor.FileOpen(MakeFile("a.php", String.Join(vbCrLf, "  if (a) {", "b();", "} else {", "c();", "      }", "d();")))
         Editor.ReindentCodeToolStripMenuItem.PerformClick()
-        Assert.Equal(0, Sci(SCI_GETLINEINDENTATION, 0))
-        Assert.Equal(4, Sci(SCI_GETLINEINDENTATION, 1))
-        Assert.Equal(0, Sci(SCI_GETLINEINDENTATION, 2))
+        Assert.Equal({0, 4, 0, 4, 0, 0}, Enumerable.Range(0, 6).Select(Function(Line) Sci(SCI_GETLINEINDENTATION, Line)))
     End Sub
 
     <Fact>
@@ -135,6 +133,11 @@ Public Class EditJobsTests
         Sci(Constant.SCI_SETSEL, 5, 5)
         Paint()
         Assert.False(Editor.GotoMatchingBraceToolStripMenuItem.Enabled)
+        Editor.FileOpen(MakeFile("b.php", "{ab}"))
+        Sci(Constant.SCI_SETSEL, 4, 4)
+        Paint()
+        Editor.GotoMatchingBraceToolStripMenuItem.PerformClick()
+        Assert.Equal(0, Sci(Constant.SCI_GETCURRENTPOS))
     End Sub
 
     <Fact>
@@ -226,5 +229,6 @@ Public Class EditJobsTests
         Assert.True(Editor.ToggleFullScreenToolStripMenuItem.Checked And Editor.TopMost)
         Editor.ToggleFullScreenToolStripMenuItem.PerformClick()
         Assert.False(Editor.FullScreenToolStripMenuItem.Checked Or Editor.TopMost)
+        Assert.Equal(0, Editor.Top)
     End Sub
 End Class

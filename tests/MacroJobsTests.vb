@@ -19,11 +19,13 @@ Public Class MacroJobsTests
         Assert.True(Editor.StopRecordingToolStripMenuItem.Enabled)
         Assert.False(Editor.StartRecordingToolStripMenuItem.Enabled Or Editor.ContinueRecordingToolStripMenuItem.Enabled Or Editor.PlaybackToolStripMenuItem.Enabled)
         Press(Keys.A, "a")
+        Press(Keys.Left)
         Press(Keys.B, "b")
+        Press(Keys.Back)
         Press(Keys.Enter, vbCr)
         Press(Keys.Control Or Keys.C)
         Editor.StopRecordingToolStripMenuItem.PerformClick()
-        Assert.Equal({"a", "b", "ENTER", "CTRL+C"}, Recorded())
+        Assert.Equal({"a", "LEFT", "b", "BACKSPACE", "ENTER", "CTRL+C"}, Recorded())
         Assert.True(Editor.PlaybackToolStripMenuItem.Enabled And Editor.ContinueRecordingToolStripMenuItem.Enabled)
         Dim Before As String = Editor.GetText()
         Sci(Constant.SCI_SETSEL, Before.Length, Before.Length)
@@ -36,7 +38,7 @@ Public Class MacroJobsTests
             Application.DoEvents()
         End While
         Application.DoEvents()
-        Assert.Equal(Before & "ab" & vbCrLf, Editor.GetText())
+        Assert.Equal(Before & vbCrLf & "a", Editor.GetText())
     End Sub
 
     <Fact>

@@ -65,6 +65,8 @@ Public Class NetworkJobsTests
         SaveSite("second", "127.0.0.1:21", "u", "p", Folder, "/")
         Restart()
         Editor.SiteManagerToolStripMenuItem.PerformClick()
+        DefaultForm(Of Ftp)().Close()
+        Editor.SiteManagerToolStripMenuItem.PerformClick()
         Dim Manager As Ftp = DefaultForm(Of Ftp)()
         Assert.Equal({"second", "first"}, Manager.SiteName.Items.Cast(Of String)().ToArray())
         Assert.Equal({"second", "first"}, Names(Editor.FileUploadMenu.DropDownItems))

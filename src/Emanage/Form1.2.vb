@@ -236,10 +236,11 @@ Partial Public Class Form1
                 SendMessage(Constant.sci, Constant.SCI_SETSEL, lineStart, SendMessage(Constant.sci, Constant.SCI_GETLINEENDPOSITION, i, 0))
                 Dim c As String
                 c = GetOneCharacter()
-                ' Only the line's last character counts. "{" keeps this line's level and raises the
+                ' The line's last character counts. "{" keeps this line's level and raises the
                 ' next by 4; "}" lowers before setting, so it lines up with its "{". For "if (a) {",
-                ' "b();" and "}" the levels are 0, 4, 0.
+                ' "b();" and "}" the levels are 0, 4, 0. "} else {", starting with "}", does both.
                 If c = "{" Then
+                    If SendMessage(Constant.sci, 2007, lineStart, 0) = AscW("}") Then indentCount = indentCount - 4
                     SendMessage(Constant.sci, Constant.SCI_SETLINEINDENTATION, i, indentCount)
                     indentCount = indentCount + 4
                 ElseIf c = "}" Then

@@ -38,7 +38,7 @@ Partial Public Class Form1
 
             Pos = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
             PosMatch = SendMessage(sci, SCI_BRACEMATCH, Pos, 0)
-            If PosMatch >= 1 Then
+            If PosMatch >= 0 Then
                 SendMessage(sci, SCI_BRACEHIGHLIGHT, Pos, PosMatch)
                 ' Despite its name, Line holds the brace's column, which SETHIGHLIGHTGUIDE uses to
                 ' light the indentation guide at that column.
@@ -50,7 +50,7 @@ Partial Public Class Form1
                 ' With no brace at the caret, the character before it is tried, so a brace just
                 ' typed still gets highlighted.
                 PosMatch = SendMessage(sci, SCI_BRACEMATCH, Pos - 1, 0)
-                If PosMatch >= 1 Then
+                If PosMatch >= 0 Then
                     SendMessage(sci, SCI_BRACEHIGHLIGHT, Pos - 1, PosMatch)
                     Line = SendMessage(sci, SCI_GETCOLUMN, Pos - 1, 0)
                     SendMessage(sci, SCI_SETHIGHLIGHTGUIDE, Line, 0)

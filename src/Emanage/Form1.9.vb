@@ -184,8 +184,7 @@ Partial Public Class Form1
         SendEditor(2079, 0, 0)
     End Sub
     Private Sub PlaybackToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlaybackToolStripMenuItem.Click
-        ' BreakNotify stays True for the whole replay and is cleared only after the last key is
-        ' queued.
+        ' BreakNotify is set before the replay and cleared after the last key is typed.
         BreakNotify = True
         SendEditor(2078, 0, 0)
         ' SendKeys goes to whichever control has focus, so the editor must be focused before the
@@ -202,6 +201,7 @@ Partial Public Class Form1
             tmp = Replace(tmp, "PAGE DOWN", "PGDN")
             tmp = Replace(tmp, "PAGE UP", "PGUP")
             tmp = Replace(tmp, "CAPS LOCK", "CAPSLOCK")
+            tmp = Replace(tmp, "BACKSPACE", "BS")
             tmp = Replace(tmp, "SPACE", " ")
             ' Split runs before the CTRL+SPACE test; for "CTRL+ " test(1) is a single space.
             test = Split(tmp, "+")
@@ -239,7 +239,8 @@ Partial Public Class Form1
                 End If
 
             End If
-            SendKeys.Send(Key)
+            ' Each key is typed before the next is sent, so keys and characters keep their order.
+            SendKeys.SendWait(Key)
         Next
         SendEditor(2079, 0, 0)
         BreakNotify = False
@@ -658,6 +659,8 @@ L0:
         Else
             Me.WindowState = FormWindowState.Maximized
             Me.FormBorderStyle = FormBorderStyle.Sizable
+            ' Back from above the screen to where View > Full Screen puts it.
+            SetWindowPos(Me.Handle, HWND_TOP, 0, 0, ScreenX, ScreenY, SWP_SHOWWINDOW)
             FullScreenToolStripMenuItem.Checked = False
             ToggleFullScreenToolStripMenuItem.Checked = False
             Me.TopMost = False

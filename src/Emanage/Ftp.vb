@@ -43,6 +43,14 @@ Public Class Ftp
         Form1.SaveFtpSites(Nothing, Name)
     End Sub
 
+    ''' <summary>
+    ''' Closing only hides the form, as with Find, so the sites stay listed when it is shown again.
+    ''' </summary>
+    Private Sub Ftp_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        Me.Hide()
+        e.Cancel = True
+    End Sub
+
     Private Sub SiteName_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SiteName.SelectedIndexChanged
         Dim Sites As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FTP", Nothing)
         For Each Site As String In Split(Sites, "|")
