@@ -96,6 +96,19 @@ Public MustInherit Class EditorTest
         Form1.SendMessageString(Constant.sci, Constant.SCI_REPLACESEL, 0, Text)
     End Sub
 
+    ''' <summary>Lets the program handle its messages and timers until Done holds, five seconds at most.</summary>
+    Protected Sub WaitUntil(ByVal Done As Func(Of Boolean))
+        Dim Waited As Stopwatch = Stopwatch.StartNew()
+        While Not Done() And Waited.ElapsedMilliseconds < 5000
+            Application.DoEvents()
+        End While
+    End Sub
+
+    ''' <summary>The captions of the editor's tabs, left to right.</summary>
+    Protected Function TabTexts() As String()
+        Return Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text).ToArray()
+    End Function
+
     ''' <summary>Lets the editor paint: it tells Form1 of a moved caret or selection then.</summary>
     Protected Sub Paint()
         Application.DoEvents()

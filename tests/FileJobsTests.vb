@@ -136,7 +136,7 @@ Public Class FileJobsTests
         Answering(Sub() Editor.DeleteFromDiskToolStripMenuItem.PerformClick(), DialogResult.Yes)
         Assert.Single(Messages)
         Assert.False(File.Exists(FileName))
-        Assert.Equal("New 1", Editor.TabControl1.TabPages.Cast(Of TabPage)().Single().Text)
+        Assert.Equal({"New 1"}, TabTexts())
         Assert.Equal("New 1", Editor.Text)
         Assert.True(String.IsNullOrEmpty(Editor.GetText()))
     End Sub
@@ -148,14 +148,9 @@ Public Class FileJobsTests
         Editor.FileOpen(MakeFile("second.txt", "second text"))
         File.Delete(First)
         Editor.TimerFileStamp.Interval = 50
-        Dim Waited As Stopwatch = Stopwatch.StartNew()
-        Answering(Sub()
-                      While Editor.TabControl1.TabCount = 3 And Waited.ElapsedMilliseconds < 5000
-                          Application.DoEvents()
-                      End While
-                  End Sub, DialogResult.No)
+        Answering(Sub() WaitUntil(Function() Editor.TabControl1.TabCount < 3), DialogResult.No)
         Assert.Equal("The file """ & First & """ doesn't exist anymore." & vbCr & "Keep this file editor?", Messages.Single())
-        Assert.Equal(New String() {"New 1", "second.txt"}, Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text))
+        Assert.Equal(New String() {"New 1", "second.txt"}, TabTexts())
         Assert.Equal("second text", Editor.GetText())
     End Sub
 
@@ -166,7 +161,7 @@ Public Class FileJobsTests
         Editor.FileOpen(Open)
         Dim Drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {Open, MakeFile("first.txt", "first"), Dropped}), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Editor, New Object() {Drop})
-        Assert.Equal(New String() {"New 1", "open.txt", "first.txt", "dropped.php"}, Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text))
+        Assert.Equal(New String() {"New 1", "open.txt", "first.txt", "dropped.php"}, TabTexts())
         Assert.Equal(Dropped, Editor.Text)
         TypeText("new ")
         Answering(Sub() Editor.ToolStripButtonSave.PerformClick())
@@ -178,10 +173,7 @@ Public Class FileJobsTests
     Public Sub DoubleClickBesideTheTabsOpensANewTab()
         Dim At As Drawing.Point = Editor.TabControl1.PointToScreen(New Drawing.Point(Editor.TabControl1.Width - 20, Editor.TabControl1.Height \ 2))
         Process.Start("xdotool", String.Format("mousemove --sync {0} {1} click --repeat 2 --delay 80 1", At.X, At.Y)).WaitForExit()
-        Dim Waited As Stopwatch = Stopwatch.StartNew()
-        While Editor.TabControl1.TabCount = 1 And Waited.ElapsedMilliseconds < 5000
-            Application.DoEvents()
-        End While
+        WaitUntil(Function() Editor.TabControl1.TabCount > 1)
         Assert.Equal(2, Editor.TabControl1.TabCount)
     End Sub
 
@@ -225,7 +217,7 @@ Public Class FileJobsTests
         Assert.True(Editor.IsDisposed)
         File.Delete(Path.Combine(Folder, "gone.txt"))
         Restart()
-        Assert.Equal(New String() {"first.txt", "second.txt"}, Editor.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(Page) Page.Text))
+        Assert.Equal(New String() {"first.txt", "second.txt"}, TabTexts())
         Assert.Equal("second text", Editor.GetText())
         Assert.Equal(3, Sci(Constant.SCI_GETCURRENTPOS))
     End Sub

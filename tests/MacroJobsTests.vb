@@ -33,10 +33,7 @@ Public Class MacroJobsTests
         ' focus is given to the editor's window as a window manager would.
         Process.Start("xdotool", "windowfocus --sync " & Editor.Handle.ToString()).WaitForExit()
         Editor.PlaybackToolStripMenuItem.PerformClick()
-        Dim Waited As Stopwatch = Stopwatch.StartNew()
-        While Editor.GetText() = Before And Waited.ElapsedMilliseconds < 5000
-            Application.DoEvents()
-        End While
+        WaitUntil(Function() Editor.GetText() <> Before)
         Application.DoEvents()
         Assert.Equal(Before & vbCrLf & "a", Editor.GetText())
     End Sub
