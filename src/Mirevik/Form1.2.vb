@@ -57,6 +57,7 @@ Partial Public Class Form1
             Else
                 ' A failed copy returns Nothing, not an empty string, so callers must check for
                 ' both.
+                Marshal.FreeHGlobal(bptr)
                 Return Nothing
             End If
 
@@ -375,11 +376,13 @@ Partial Public Class Form1
         ' This method is like VarPtr, and it returns a numeric
         ' value that is the physical memory address of the Object e
         ' In VB6 this was much easier with VarPtr()
+        ' The object stays pinned, so the address holds, until the next SendMessage has been
+        ' handled; SendMessage then frees the handle.
         Dim GC As System.Runtime.InteropServices.GCHandle = _
             System.Runtime.InteropServices.GCHandle.Alloc(e, _
             System.Runtime.InteropServices.GCHandleType.Pinned)
         Dim PinnedObjAdr As Long = GC.AddrOfPinnedObject.ToInt64
-        GC.Free()
+        PinnedObjects.Add(GC)
         Return PinnedObjAdr
     End Function
 

@@ -170,8 +170,21 @@ Partial Public Class Form1
     ''' procedure has handled the message. The return value means whatever that message defines.
     ''' </summary>
     Public Shared Function SendMessage(ByVal hWnd As Integer, ByVal Msg As UInt32, ByVal wParam As Long, ByVal lParam As Long) As Integer
-        Return Win32.SendMessage(New IntPtr(hWnd), Msg, New IntPtr(wParam), New IntPtr(lParam))
+        ' What VarPtr pinned for this message's parameters stays pinned until the message is handled.
+        Dim Pinned() As GCHandle = PinnedObjects.ToArray()
+        PinnedObjects.Clear()
+        Try
+            Return Win32.SendMessage(New IntPtr(hWnd), Msg, New IntPtr(wParam), New IntPtr(lParam))
+        Finally
+            For Each Pin As GCHandle In Pinned
+                Pin.Free()
+            Next
+        End Try
     End Function
+    ''' <summary>
+    ''' The objects VarPtr pinned since the last SendMessage began.
+    ''' </summary>
+    Private Shared ReadOnly PinnedObjects As New List(Of GCHandle)
     ''' <summary>
     ''' The string is handed over as ANSI bytes (Encoding.Default) ending in a NUL. Characters with
     ''' no mapping in the ANSI code page are replaced. The native copy lives only for the duration
