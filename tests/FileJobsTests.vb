@@ -15,6 +15,12 @@ Public Class FileJobsTests
         Assert.Equal("page.php", Editor.TabControl1.SelectedTab.Text)
         Assert.Equal(FileName, Editor.TabControl1.SelectedTab.ToolTipText)
         Assert.Equal("<?php echo 1; ?>", Editor.GetText())
+        Editor.CloseToolStripMenuItem1.PerformClick()
+        Answering(Sub() Editor.ToolStripButtonOpen.PerformClick(), SaveAs:=FileName)
+        Assert.Equal(FileName, Editor.TabControl1.SelectedTab.ToolTipText)
+        Editor.CloseToolStripMenuItem1.PerformClick()
+        Answering(Sub() Editor.ToolStripButtonOpen.PerformClick())
+        Assert.Equal({"New 1"}, TabTexts())
     End Sub
 
     <Fact>
@@ -34,6 +40,15 @@ Public Class FileJobsTests
         Editor.ToolStripButtonSave.PerformClick()
         Assert.Equal("new one", File.ReadAllText(FileName))
         Assert.Equal(0, Editor.TabControl1.SelectedTab.ImageIndex)
+        ' A write that fails leaves the tab modified, and Exit keeps the editor open.
+        File.Delete(FileName)
+        Directory.CreateDirectory(FileName)
+        TypeText("x")
+        Answering(Sub() Editor.ToolStripButtonSave.PerformClick())
+        Assert.Equal("Please check whether if this file is opened in another program", Messages.Single())
+        Assert.Equal(1, Editor.TabControl1.SelectedTab.ImageIndex)
+        ExitEditor(DialogResult.Yes)
+        Assert.False(Editor.IsDisposed)
     End Sub
 
     <Fact>
@@ -77,6 +92,9 @@ Public Class FileJobsTests
         Assert.Equal("new one", File.ReadAllText(FileName))
         Answering(Sub() Editor.RenameToolStripMenuItem1.PerformClick(), SaveAs:=Path.Combine(Folder, "b.txt"))
         Assert.False(File.Exists(FileName))
+        Assert.Equal("new one", File.ReadAllText(Path.Combine(Folder, "b.txt")))
+        Assert.Equal("b.txt", Editor.TabControl1.SelectedTab.Text)
+        Answering(Sub() Editor.RenameToolStripMenuItem1.PerformClick(), SaveAs:="/proc/c.txt")
         Assert.Equal("new one", File.ReadAllText(Path.Combine(Folder, "b.txt")))
         Assert.Equal("b.txt", Editor.TabControl1.SelectedTab.Text)
     End Sub
@@ -159,6 +177,9 @@ Public Class FileJobsTests
         Dim Open As String = MakeFile("open.txt", "open")
         Dim Dropped As String = MakeFile("dropped.php", "dropped")
         Editor.FileOpen(Open)
+        Dim Text As New DragEventArgs(New DataObject(DataFormats.Text, "text"), 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+        Answering(Sub() GetType(Control).GetMethod("OnDragEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Editor, New Object() {Text}))
+        Assert.Empty(Messages)
         Dim Drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {Open, MakeFile("first.txt", "first"), Dropped}), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy)
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Editor, New Object() {Drop})
         Assert.Equal(New String() {"New 1", "open.txt", "first.txt", "dropped.php"}, TabTexts())

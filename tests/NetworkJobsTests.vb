@@ -53,6 +53,9 @@ Public Class NetworkJobsTests
             Dialog.OpenUrl.PerformClick()
             Assert.Equal("127.0.0.1:" & Port & "-page.html", Editor.TabControl1.SelectedTab.Text)
             Assert.Equal("<html><body>served</body></html>", Editor.GetText())
+            Answering(Sub() Editor.MenuFileSave.PerformClick(), SaveAs:=Path.Combine(Folder, "page.html"))
+            Assert.Empty(Messages)
+            Assert.Equal("<html><body>served</body></html>", File.ReadAllText(Path.Combine(Folder, "page.html")))
             Dialog.ComboBoxUrl.Text = "http://127.0.0.1:" & FreePort() & "/"
             Answering(Sub() Dialog.OpenUrl.PerformClick())
             Assert.Equal("Can not access web page", Messages.Single())
@@ -63,20 +66,30 @@ Public Class NetworkJobsTests
     Public Sub SiteManagerListsSitesInBothUploadMenusAndDeletesThem()
         SaveSite("first", "127.0.0.1:21", "u", "p", Folder, "/")
         SaveSite("second", "127.0.0.1:21", "u", "p", Folder, "/")
+        SaveSite("third", "127.0.0.1:21", "second", "p", Folder, "/")
         Restart()
         Editor.SiteManagerToolStripMenuItem.PerformClick()
         DefaultForm(Of Ftp)().Close()
-        Editor.SiteManagerToolStripMenuItem.PerformClick()
+        Editor.UploadToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem)().Single(Function(Item) Item.Text = "Site Manager").PerformClick()
         Dim Manager As Ftp = DefaultForm(Of Ftp)()
-        Assert.Equal({"second", "first"}, Manager.SiteName.Items.Cast(Of String)().ToArray())
-        Assert.Equal({"second", "first"}, Names(Editor.FileUploadMenu.DropDownItems))
+        Assert.True(Manager.Visible)
+        Assert.Equal({"third", "second", "first"}, Manager.SiteName.Items.Cast(Of String)().ToArray())
+        Assert.Equal({"third", "second", "first"}, Names(Editor.FileUploadMenu.DropDownItems))
         Assert.Contains("first", Names(Editor.UploadToolStripMenuItem.DropDownItems))
         Manager.SiteName.SelectedItem = "first"
         Assert.Equal(Folder, Manager.Fields(4).Text)
         Manager.DeleteSite.PerformClick()
-        Assert.Equal({"second"}, Manager.SiteName.Items.Cast(Of String)().ToArray())
-        Assert.Equal({"second"}, Names(Editor.FileUploadMenu.DropDownItems))
+        Assert.Equal({"third", "second"}, Manager.SiteName.Items.Cast(Of String)().ToArray())
+        Assert.Equal({"third", "second"}, Names(Editor.FileUploadMenu.DropDownItems))
         Assert.DoesNotContain("first", Names(Editor.UploadToolStripMenuItem.DropDownItems))
+        For Each Name As String In {"third", "second"}
+            Manager.SiteName.SelectedItem = Name
+            Manager.DeleteSite.PerformClick()
+        Next
+        Assert.Empty(Editor.FileUploadMenu.DropDownItems)
+        Restart()
+        Editor.SiteManagerToolStripMenuItem.PerformClick()
+        Assert.Empty(DefaultForm(Of Ftp)().SiteName.Items)
     End Sub
 
     <Fact>

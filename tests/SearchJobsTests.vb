@@ -75,6 +75,10 @@ Public Class SearchJobsTests
         Answering(Sub() Finder.FindAll.PerformClick())
         Assert.Equal("3 Match(es) Occurrence(s)", Messages.Single())
         Assert.Equal(New Integer() {4, 0, 4}, {Sci(Constant.SCI_MARKERGET, 0), Sci(Constant.SCI_MARKERGET, 1), Sci(Constant.SCI_MARKERGET, 2)})
+        Finder.FindWhat.Text = "^"
+        Finder.FindUseRegularExpressions.Checked = True
+        Answering(Sub() Finder.FindAll.PerformClick())
+        Assert.Equal("3 Match(es) Occurrence(s)", Messages.Last())
     End Sub
 
     <Fact>
@@ -102,6 +106,10 @@ Public Class SearchJobsTests
         Assert.Equal("2 Occurrences were replaced", Messages.Single())
         Editor.UndoToolStripMenuItem.PerformClick()
         Assert.Equal("foo(1) foo(22) food", Editor.GetText())
+        Finder.ReplaceWhat.Text = "$"
+        Finder.ReplaceWith.Text = ";"
+        Answering(Sub() Finder.ReplaceReplaceAll.PerformClick())
+        Assert.Equal("foo(1) foo(22) food;", Editor.GetText())
     End Sub
 
     <Fact>
@@ -171,17 +179,22 @@ Public Class SearchJobsTests
         Dialog.LineNo.Text = "3"
         Dialog.Button1.PerformClick()
         Assert.Equal(6, Sci(Constant.SCI_GETCURRENTPOS))
+        Dialog.LineNo.Text = ""
+        Dialog.Button1.PerformClick()
+        Assert.Equal(6, Sci(Constant.SCI_GETCURRENTPOS))
     End Sub
 
     <Fact>
     Public Sub SearchInFilesListsThePhpFilesUnderItsFolder()
         Dim Root As String = Path.Combine(Environment.CurrentDirectory, "E:")
+        Editor.FindToolStripMenuItem.PerformClick()
+        Finder.FlatTabControl1.SelectedIndex = 2
+        Finder.Button1.PerformClick()
+        Assert.Empty(Finder.ListBox1.Items)
         Directory.CreateDirectory(Path.Combine(Root, "ddd", "sub"))
         Try
             File.WriteAllText(Path.Combine(Root, "ddd", "sub", "a.php"), "")
             File.WriteAllText(Path.Combine(Root, "ddd", "b.txt"), "")
-            Editor.FindToolStripMenuItem.PerformClick()
-            Finder.FlatTabControl1.SelectedIndex = 2
             Finder.Button1.PerformClick()
             Assert.Equal(Path.Combine(Root, "ddd", "sub", "a.php"), Finder.ListBox1.Items.Cast(Of String)().Single())
         Finally

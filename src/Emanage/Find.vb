@@ -2,13 +2,13 @@ Option Compare Text
 Namespace Emanage
 Public Class Find
     ''' <summary>
-    ''' Closing is cancelled and the form is only hidden, so this one instance and its text, options
-    ''' and checked documents outlive each close.
+    ''' A close by the user is cancelled and the form is only hidden, so this one instance and its
+    ''' text, options and checked documents outlive each close.
     ''' </summary>
     Private Sub Find_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Hide()
         Form1.EditorFocus()
-        e.Cancel = True
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
     ''' <summary>
     ''' A value of 1 disables the action buttons and sets BreakNotify; any other value enables all
@@ -144,8 +144,7 @@ Public Class Find
         End If
     End Sub
     ''' <summary>
-    ''' Lists every .php file under one fixed folder, subfolders included. GetFiles throws if that
-    ''' folder does not exist.
+    ''' Lists every .php file under one fixed folder, subfolders included, when that folder exists.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim str As String = ""
@@ -154,7 +153,11 @@ Public Class Find
         Dim di As IO.DirectoryInfo
         Dim fi As IO.FileInfo
         di = New IO.DirectoryInfo("E:\ddd")
-        files = di.GetFiles("*.php", IO.SearchOption.AllDirectories)
+        Try
+            files = di.GetFiles("*.php", IO.SearchOption.AllDirectories)
+        Catch ex As IO.DirectoryNotFoundException
+            Exit Sub
+        End Try
         For Each fi In files
             ListBox1.Items.Add(fi.FullName)
         Next

@@ -505,8 +505,7 @@ jumpoverClose:
             OpenFileDialog1.Filter = "PHP files (*.php)|*.php|All files|*.*"
             OpenFileDialog1.FilterIndex = 2
             OpenFileDialog1.RestoreDirectory = True
-            OpenFileDialog1.ShowDialog()
-            FileName = OpenFileDialog1.FileName
+            If OpenFileDialog1.ShowDialog() = DialogResult.OK Then FileName = OpenFileDialog1.FileName
         End If
         If FileName <> "" Then
             Dim FilePath As System.IO.FileInfo = New System.IO.FileInfo(FileName)

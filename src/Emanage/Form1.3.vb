@@ -17,7 +17,7 @@ Partial Public Class Form1
     Public Sub FileOpenWebPage(ByVal Url As String)
 
         Try
-            If Url.StartsWith("http://") = False Then
+            If Url.StartsWith("http://") = False And Url.StartsWith("https://") = False Then
                 Url = "http://" & Url
             End If
 
@@ -30,6 +30,8 @@ Partial Public Class Form1
             ' for another encoding.
             objStreamReader = New StreamReader(response.GetResponseStream())
             Dim Body As String = objStreamReader.ReadToEnd()
+            objStreamReader.Close()
+            response.Close()
 
             TabControl1.TabPages.Add("New")
             Dim TabIndex As Integer = TabControl1.TabPages.Count - 1
@@ -61,6 +63,8 @@ Partial Public Class Form1
 
                     ' Body goes through SendMessageString, so it reaches the editor as ANSI bytes.
                     SendMessageString(Constant.sci, Constant.SCI_SETTEXT, 0, Body)
+                    ' Stamped as a new tab is, so Save finds the encoding to write the page in.
+                    SaveStamp(Nothing, "UTF-8 without BOM", -1)
                     SetFormTitle()
                 End If
             Next
@@ -143,13 +147,17 @@ Partial Public Class Form1
                     ' the new write time, so it never runs between the two.
                     TimerFileStamp.Enabled = False
                     ' An unsaved tab has no path yet, so its encoding is looked up by caption. A
-                    ' missing encoding only shows a message, and the save still goes ahead.
+                    ' missing encoding shows a message and writes nothing. A tab whose file was not
+                    ' written keeps its caption and its unsaved mark.
                     Dim FileEncoding As String = GetFileEncoding(TabControl1.SelectedTab.Text)
                     If FileEncoding = "" Then
                         MsgBox("Can get file format.")
                     End If
 
-                    FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding)
+                    If Not FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding) Then
+                        TimerFileStamp.Enabled = True
+                        Exit Sub
+                    End If
 
                     Dim NameSplit As New FileInfo(SaveFileDialog1.FileName)
                     TabControl1.SelectedTab.ToolTipText = SaveFileDialog1.FileName
@@ -173,7 +181,10 @@ Partial Public Class Form1
                     MsgBox("Can get file format.")
                 End If
 
-                FileSaveEncoding(TabControl1.SelectedTab.ToolTipText, FileString, FileEncoding)
+                If Not FileSaveEncoding(TabControl1.SelectedTab.ToolTipText, FileString, FileEncoding) Then
+                    TimerFileStamp.Enabled = True
+                    Exit Sub
+                End If
                 SaveStamp(TabControl1.SelectedTab.ToolTipText, FileEncoding)
                 TimerFileStamp.Enabled = True
 
@@ -196,6 +207,10 @@ Partial Public Class Form1
     Public Function FileSaveEncoding(ByVal FileName As String, ByVal FileString As String, ByVal FileEncoding As String) As Boolean
 
         Try
+            ' The result and SaveDone stay False and 0 until one of the branches below has written
+            ' the file.
+            FileSaveEncoding = False
+            SaveDone = 0
 
             ' Blank text is not written when message 2182 returns non-zero, and the result stays
             ' False. Trim strips spaces, not tabs or line breaks. Nothing makes an empty file.
@@ -211,7 +226,7 @@ Partial Public Class Form1
                 ' code page is UTF-8.
                 File.WriteAllBytes(FileName, System.Text.Encoding.GetEncoding(0).GetBytes(FileString))
                 FileSaveEncoding = True
-                ' SaveDone = 1 records that a write completed. FileSave sets it to 0 when its
+                ' SaveDone = 1 records that a write completed. FileSave also sets it to 0 when its
                 ' dialog is cancelled.
                 SaveDone = 1
             End If
@@ -250,14 +265,13 @@ Partial Public Class Form1
                 SaveDone = 1
             End If
 
-            FileSaveEncoding = False
             ' BreakNotify is reset here only when no exception occurs. Callers clear it again in
             ' their Finally.
             BreakNotify = False
 
         Catch ex As Exception
-            ' Write errors are shown here and not rethrown, so the calling save goes on to update
-            ' the tab and stamp.
+            ' Write errors are shown here and not rethrown; the result stays False, so the calling
+            ' save leaves the tab and stamp as they were.
             MessageBox.Show("Please check whether if this file is opened in another program", "Save Failed", MessageBoxButtons.OK)
         End Try
 
@@ -303,7 +317,10 @@ Partial Public Class Form1
                             If FileEncoding = "" Then
                                 MsgBox("Can get file format.")
                             End If
-                            FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding)
+                            If Not FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding) Then
+                                TimerFileStamp.Enabled = True
+                                Continue For
+                            End If
 
                             Dim NameSplit As New FileInfo(SaveFileDialog1.FileName)
 
@@ -333,7 +350,10 @@ Partial Public Class Form1
                         If FileEncoding = "" Then
                             MsgBox("Can get file format.")
                         End If
-                        FileSaveEncoding(TabControl1.TabPages.Item(TabIndex).ToolTipText, FileString, FileEncoding)
+                        If Not FileSaveEncoding(TabControl1.TabPages.Item(TabIndex).ToolTipText, FileString, FileEncoding) Then
+                            TimerFileStamp.Enabled = True
+                            Continue For
+                        End If
                         SaveStamp(TabControl1.TabPages.Item(TabIndex).ToolTipText, FileEncoding)
                         TimerFileStamp.Enabled = True
 
@@ -407,7 +427,8 @@ Partial Public Class Form1
                 If FileEncoding = "" Then
                     MsgBox("Can get file format.")
                 End If
-                FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding)
+                ' The old file is deleted, and the tab moved to the new one, only once it is written.
+                If Not FileSaveEncoding(SaveFileDialog1.FileName, FileString, FileEncoding) Then Exit Sub
 
                 If Not RenameFile = "" And RenameFile <> SaveFileDialog1.FileName Then
                     RemoveStamp(RenameFile)
@@ -520,12 +541,12 @@ Partial Public Class Form1
             Dim ItemIndex As Integer
             Dim ArrayItem As String
 
-            ' Matching is by substring, so the first entry that merely contains FileName is the
-            ' one replaced. Only one entry is removed.
+            ' The entry whose path field is FileName is the one replaced. Only one entry is
+            ' removed.
             For ItemIndex = 0 To SaveFileStamp.Items.Count - 1
                 ArrayItem = SaveFileStamp.Items.Item(ItemIndex)
-                Dim FoundPos As Integer = ArrayItem.IndexOf(FileName, 0, ArrayItem.Length)
-                If FoundPos >= 0 Then
+                Dim FoundPos As Integer = ArrayItem.IndexOf(FileName & "|", 0, ArrayItem.Length)
+                If FoundPos = 0 Then
                     SaveFileStamp.Items.RemoveAt(ItemIndex)
                     Exit For
                 End If
@@ -548,12 +569,12 @@ Partial Public Class Form1
             Dim ItemIndex As Integer
             Dim ArrayItem As String
 
-            ' Same substring match as SaveStamp: only the first entry containing FileName is
+            ' Same match as SaveStamp: only the first entry whose path field is FileName is
             ' removed.
             For ItemIndex = 0 To SaveFileStamp.Items.Count - 1
                 ArrayItem = SaveFileStamp.Items.Item(ItemIndex)
-                Dim FoundPos As Integer = ArrayItem.IndexOf(FileName, 0, ArrayItem.Length)
-                If FoundPos >= 0 Then
+                Dim FoundPos As Integer = ArrayItem.IndexOf(FileName & "|", 0, ArrayItem.Length)
+                If FoundPos = 0 Then
                     SaveFileStamp.Items.RemoveAt(ItemIndex)
                     Exit For
                 End If

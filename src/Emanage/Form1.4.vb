@@ -36,12 +36,12 @@ Partial Public Class Form1
                 End If
                 For Each RetSites0 In RetSites
                     RetSites2 = Split(RetSites0, "^", , vbTextCompare)
-                    ' A stored entry is left out when its name occurs anywhere in the list built
-                    ' so far. A non-empty FTPInfo goes first and is followed by at most 14 older
+                    ' A stored entry is left out when the list built so far has an entry of that
+                    ' name. A non-empty FTPInfo goes first and is followed by at most 14 older
                     ' entries. With FTPInfo empty, Site still holds the whole stored string, so
                     ' every name is found and the list is rebuilt unchanged. Contains is an
                     ' ordinal, case-sensitive test that Option Compare Text does not affect.
-                    If Not Site.Contains(RetSites2(0)) Then
+                    If Not ("|" & Site).Contains("|" & RetSites2(0) & "^") Then
                         If Site = "" Then
                             Site = RetSites0
                         Else
@@ -69,12 +69,13 @@ Partial Public Class Form1
                 End If
             Next
         End If
-        ' An empty result leaves both the registry value and the menus untouched.
-        If Site <> "" Then
+        ' An empty result leaves both the registry value and the menus untouched, unless the last
+        ' site was deleted.
+        If Site <> "" Or DeleteSiteName <> "" Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "FTP", Site)
 
-            RetSites = Split(Site, "|", , vbTextCompare)
+            RetSites = Site.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
             Count = 0
             UploadToolStripMenuItem.DropDownItems.Clear()
             FileUploadMenu.DropDownItems.Clear()
@@ -107,6 +108,9 @@ Partial Public Class Form1
             ' matched by label.
             If sender.ToString = "Open All Recent Files" Then
                 OpenAllRecentFilesList()
+                Exit Sub
+            ElseIf sender.ToString = "Site Manager" Then
+                SiteManagerToolStripMenuItem_Click(sender, e)
                 Exit Sub
             ElseIf sender.ToString = "Empty Recent Files List" Then
                 My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
@@ -205,7 +209,7 @@ Partial Public Class Form1
             End If
             For Each RetFavoritesDirs0 In RetFavoritesDirs
                 If System.IO.Directory.Exists(RetFavoritesDirs0) Then
-                    If Not FilesList.Contains(RetFavoritesDirs0) Then
+                    If Not ("|" & FilesList & "|").Contains("|" & RetFavoritesDirs0 & "|") Then
                         If FilesList = "" Then
                             FilesList = RetFavoritesDirs0
                         Else
@@ -250,7 +254,7 @@ Partial Public Class Form1
 
             For Each RetRecentFilings0 In RetRecentFiles
                 If System.IO.File.Exists(RetRecentFilings0) Then
-                    If Not RecentFilesValues.Contains(RetRecentFilings0) Then
+                    If Not ("|" & RecentFilesValues & "|").Contains("|" & RetRecentFilings0 & "|") Then
                         If RecentFilesValues = "" Then
                             RecentFilesValues = RetRecentFilings0
                         Else
@@ -523,13 +527,17 @@ Partial Public Class Form1
                     End If
                 Else
                     ' FirstLine holds a document position here. The end of the last match becomes
-                    ' the next search start, e.g. a hit over 10..14 resumes at 14.
+                    ' the next search start, e.g. a hit over 10..14 resumes at 14; an empty match
+                    ' resumes one character on.
                     FirstLine = SendMessage(Constant.sci, SCI_GETTARGETEND, 0, 0)
+                    If SearchEndPos = SearchStartPos Then FirstLine = FirstLine + 1
                     SendMessage(Constant.sci, SCI_SETTARGETSTART, FirstLine, 0)
                     SendMessage(Constant.sci, SCI_SETTARGETEND, SearchToPos, 0)
                 End If
                 RetVal = SendMessageString(Constant.sci, SCI_SEARCHINTARGET, FindWhat.Length, FindWhat)
-                If Not RetVal = -1 Then
+                ' An empty match found again where the last one was, at the document's end, ends
+                ' the search.
+                If Not RetVal = -1 And Not (OccurrencesNo <> 0 And RetVal = SearchStartPos) Then
                     OccurrencesNo = OccurrencesNo + 1
                 Else
                     If OccurrencesNo = 0 Then

@@ -171,6 +171,7 @@ Partial Public Class Form1
         Dim Flags As Integer
         Dim POLength As Integer
         Dim Actual = 0
+        Dim EmptyMatch As Boolean
 
         Try
             BreakNotify = False
@@ -196,6 +197,7 @@ Partial Public Class Form1
                 ' first replaces the target matched in the previous pass and then searches for the
                 ' next one.
                 If OccurrencesNo <> 0 Then
+                    EmptyMatch = SendMessage(sci, SCI_GETTARGETSTART, 0, 0) = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
                     If Find.ReplaceUseRegularExpressions.Checked = True Then
                         ReplaceWithLength = SendMessageString(sci, SCI_REPLACETARGETRE, ReplaceWith.Length, ReplaceWith)
 
@@ -224,11 +226,13 @@ Partial Public Class Form1
                         SendMessage(sci, SCI_SETTARGETEND, SearchToPos, 0)
                     End If
                 Else
-                    ' The next search starts at the end of the replaced text. If ReplaceWith
+                    ' The next search starts at the end of the replaced text, one character on
+                    ' after an empty match; past the document's end it stops. If ReplaceWith
                     ' contains ReplaceWhat, the new text is therefore never matched again.
                     POLength = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
+                    If EmptyMatch Then POLength = POLength + 1
                     SendMessage(sci, SCI_SETTARGETSTART, POLength, 0)
-                    If SearchToPos < POLength Then
+                    If SearchToPos < POLength Or POLength > SendMessage(sci, SCI_GETTEXTLENGTH, 0, 0) Then
                         SearchToPos = SearchToPos + ReplaceWithLength
                         Find.DisableButtons(0)
                         Exit For
@@ -290,6 +294,7 @@ Partial Public Class Form1
         Dim POLength As Integer
         Dim Actual = 0
         Dim Occurrences = 0
+        Dim EmptyMatch As Boolean
         Dim CurrentPageID As Integer
         Dim SelectedTab As Integer
 
@@ -355,6 +360,7 @@ Partial Public Class Form1
                 Dim Actual2 As Integer
                 For Actual = 1 To 999999999
                     If OccurrencesNo <> 0 Then
+                        EmptyMatch = SendMessage(sci, SCI_GETTARGETSTART, 0, 0) = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
                         If Find.ReplaceUseRegularExpressions.Checked = True Then
                             ReplaceWithLength = SendMessageString(sci, SCI_REPLACETARGETRE, ReplaceWith.Length, ReplaceWith)
 
@@ -371,8 +377,9 @@ Partial Public Class Form1
                         SendMessage(sci, SCI_SETTARGETEND, SearchToPos, 0)
                     Else
                         POLength = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
+                        If EmptyMatch Then POLength = POLength + 1
                         SendMessage(sci, SCI_SETTARGETSTART, POLength, 0)
-                        If SearchToPos < POLength Then
+                        If SearchToPos < POLength Or POLength > SendMessage(sci, SCI_GETTEXTLENGTH, 0, 0) Then
                             SearchToPos = SearchToPos + ReplaceWithLength
                             Find.DisableButtons(0)
                             Exit For

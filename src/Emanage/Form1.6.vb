@@ -31,10 +31,6 @@ Partial Public Class Form1
                 End If
             End If
         End If
-        ' Clears all styles back to the default style first, so colours set by an earlier call for
-        ' another language do not leak into this one. Every per-style colour below must come after
-        ' this line.
-        SendMessage(sci, 2050, 0, 0)
         ' Tab width of 4 columns.
         SendMessage(sci, 2036, 4, 0)
         If FontName <> "" Then
@@ -48,10 +44,15 @@ Partial Public Class Form1
         If FontName = "" Then
             FontName = "Fixedsys"
         End If
-        fontBytes = Encoding.UTF8.GetBytes(FontName)
+        ' The name is handed over as UTF-8 bytes ending in a NUL.
+        fontBytes = Encoding.UTF8.GetBytes(FontName & vbNullChar)
         SendMessage(sci, SCI_STYLESETFONT, STYLE_DEFAULT, VarPtr(fontBytes))
         SendMessage(sci, SCI_STYLESETSIZE, STYLE_DEFAULT, 10)
-        fontBytes = Encoding.UTF8.GetBytes(FontName)
+        ' Clears all styles back to the default style, its font included, so colours set by an
+        ' earlier call for another language do not leak into this one. Every per-style colour
+        ' below must come after this line.
+        SendMessage(sci, 2050, 0, 0)
+        fontBytes = Encoding.UTF8.GetBytes(FontName & vbNullChar)
         SendMessage(sci, SCI_STYLESETFONT, STYLE_LINENUMBER, VarPtr(fontBytes))
         SendMessage(sci, SCI_STYLESETSIZE, STYLE_LINENUMBER, 10)
         ' VB's RGB packs the channels as red + green*256 + blue*65536, the BGR order Scintilla
@@ -66,7 +67,7 @@ Partial Public Class Form1
         SendMessage(sci, 2523, 0, 100)
         ' A wParam of 1 makes Scintilla use these selection colours instead of its own defaults.
         SendMessage(sci, SCI_SETSELFORE, 1, RGB(0, 0, 0))
-        SendMessage(sci, SCI_SETSELBACK, 1, RGB(255, 255, 255))
+        SendMessage(sci, SCI_SETSELBACK, 1, RGB(192, 192, 192))
         ' The PHP brace highlight uses the same red on pale yellow as style 18 in both the XML and
         ' PHP branches.
         If Language = "PHP" Then
@@ -354,7 +355,7 @@ Partial Public Class Form1
 
             SendMessage(sci, SCI_STYLESETFORE, 76, 1060864)
             SendMessage(sci, SCI_STYLESETBACK, 76, RGB(255, 255, 255))
-            SendMessage(sci, SCI_STYLESETBACK, 77, RGB(0, 255, 0))
+            SendMessage(sci, SCI_STYLESETFORE, 77, RGB(0, 255, 0))
             SendMessage(sci, SCI_STYLESETBACK, 77, RGB(255, 255, 255))
 
             SendMessage(sci, SCI_STYLESETFORE, 81, 0)

@@ -247,6 +247,8 @@ NextFile:
             ListBoxFiles.Width = Me.Width - 33
             ListBoxFiles.Height = Me.Height - 146
             Files = CType(e.Data.GetData(DataFormats.FileDrop), String())
+            ' Dragged text carries no file list.
+            If Files Is Nothing Then Exit Sub
             For idx = 0 To Files.Length - 1
                 ListBoxFiles.Items.Add(Files(idx))
             Next
@@ -284,6 +286,8 @@ NextFile:
                     UserInput = MessageBox.Show("Save File" & " """ & TabControl1.SelectedTab.Text & """?", "Save", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     If UserInput = DialogResult.Yes Then
                         FileSave()
+                        ' A file that was not written stops the exit as Cancel does.
+                        If SaveDone <> 1 Then UserInput = DialogResult.Cancel
                     End If
                     ' Cancel stops the exit and skips the remaining tabs; files already saved in
                     ' this loop stay saved.
@@ -344,7 +348,7 @@ NextFile:
                     ' Pressing a modifier key on its own is not recorded.
                     If KeyName.ToUpper = "CONTROLKEY, CONTROL" Or KeyName.ToUpper = "SHIFTKEY, SHIFT" Or KeyName.ToUpper = "MENU, ALT" Then
 
-                    ElseIf KeyName.ToUpper = ",, CTRL" Then
+                    ElseIf KeyName.ToUpper = ",, CONTROL" Then
                         Macro.Items.Add("CTRL+,")
                     ElseIf KeyName.ToUpper.EndsWith(", CONTROL") = True Then
                         Dim StrSplit() As String

@@ -47,7 +47,7 @@ Partial Public Class Form1
                 Else
                     ' The list is "|"-separated. Example: names "abs", "abs" and "acos" give
                     ' "abs|acos".
-                    If AutoCompleteApiList.Contains("|" & Trim(apilistbre(0)) & "|") = False And AutoCompleteApiList.EndsWith("|" & Trim(apilistbre(0))) = False Then
+                    If ("|" & AutoCompleteApiList & "|").Contains("|" & Trim(apilistbre(0)) & "|") = False Then
                         AutoCompleteApiList = AutoCompleteApiList & "|" & Trim(apilistbre(0))
                     End If
                 End If

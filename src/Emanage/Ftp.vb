@@ -44,11 +44,12 @@ Public Class Ftp
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form, as with Find, so the sites stay listed when it is shown again.
+    ''' Closing by the user only hides the form, as with Find, so the sites stay listed when it is
+    ''' shown again.
     ''' </summary>
     Private Sub Ftp_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Me.Hide()
-        e.Cancel = True
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
 
     Private Sub SiteName_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SiteName.SelectedIndexChanged

@@ -2,18 +2,17 @@ Namespace Emanage
 Public Class GotoLineForm
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' LineNo must hold a number; CInt rounds fractional text and throws on text it cannot
-        ' convert.
-        Form1.GotoLine(CInt(LineNo.Text))
+        ' Text that is not a number is left alone; CInt rounds fractional text.
+        If IsNumeric(LineNo.Text) Then Form1.GotoLine(CInt(LineNo.Text))
     End Sub
 
 
     Private Sub GotoLineForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Hide()
         Form1.EditorFocus()
-        ' Cancelling the close keeps this instance alive, so the dialog is only hidden and can be
-        ' shown again.
-        e.Cancel = True
+        ' Cancelling a close by the user keeps this instance alive, so the dialog is only hidden and
+        ' can be shown again.
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
 
     Private Sub GotoLineForm_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
