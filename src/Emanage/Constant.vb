@@ -1,8 +1,7 @@
 Namespace Emanage
 ''' <summary>
 ''' The handle of the editor window and the values of the Scintilla messages, notifications and
-''' flags that Form1 sends and reads (Scintilla's documented values). SciMsg and Se are
-''' project-level import aliases of this module.
+''' flags that Form1 sends and reads (Scintilla's documented values).
 ''' </summary>
 Public Module Constant
     Public sci As IntPtr

@@ -55,7 +55,7 @@ Public Class Find
     Private Sub ReplaceReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReplaceReplaceAll.Click
         DisableButtons(1)
         ' Opens a Scintilla undo group so the edits of the replace-all can be undone together.
-        Form1.SendEditor(Se.SCI_BEGINUNDOACTION, 0, 0)
+        Form1.SendEditor(Constant.SCI_BEGINUNDOACTION, 0, 0)
         Form1.SaveLinePos()
         Form1.SearchReplaceAll(ReplaceWhat.Text, ReplaceWith.Text)
         Form1.SaveFindWhat(ReplaceWhat.Text)
@@ -217,7 +217,7 @@ Public Class Find
         If CheckBoxMarkLine.Checked Then
             ' A marker number of -1 clears every marker, so only lines from this search stay
             ' marked.
-            Form1.SendEditor(Se.SCI_MARKERDELETEALL, -1, 2)
+            Form1.SendEditor(Constant.SCI_MARKERDELETEALL, -1, 2)
         End If
         Form1.SearchFindAll(FindWhat.Text, True)
     End Sub

@@ -31,7 +31,7 @@ Partial Public Class Form1
         ' SciLexer.dll registers the "Scintilla" window class when loaded, so LoadLibrary must
         ' come first. The size follows the form: 800x600 gives 767x455.
         sci = CreateWindowEx(0, "Scintilla", "sciMain", WS_CHILD_VISIBLE_TABSTOP, 8, 83, Me.Width - 33, Me.Height - 145, Me.Handle, 0, New IntPtr(0), Nothing)
-        SendMessage(sci, SciMsg.SCI_SETSCROLLWIDTH, 800, 0)
+        SendMessage(sci, Constant.SCI_SETSCROLLWIDTH, 800, 0)
 
         'Folding
         SetProperty("fold", "1")
@@ -40,34 +40,34 @@ Partial Public Class Form1
         SetProperty("fold.comment", "1")
         SetProperty("fold.preprocessor", "1")
         ' Marker numbers 25 to 31 are the ones Scintilla reserves for fold-margin symbols.
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 30, 12)
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 31, 14)
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 25, 13)
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 26, 15)
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 27, 11)
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 29, 9)
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 28, 10)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 30, 12)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 31, 14)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 25, 13)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 26, 15)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 27, 11)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 29, 9)
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 28, 10)
         ' Marker 25 was already defined above. This later definition is the one that takes effect.
-        SendMessage(sci, SciMsg.SCI_MARKERDEFINE, 25, 12)
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 30, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 30, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 31, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 31, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 27, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 29, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 28, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 31, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 27, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 29, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 28, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 26, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 26, RGB(255, 255, 255))
-        SendMessage(sci, SciMsg.SCI_MARKERSETBACK, 25, RGB(160, 160, 160))
-        SendMessage(sci, SciMsg.SCI_MARKERSETFORE, 25, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERDEFINE, 25, 12)
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 30, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 30, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 31, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 31, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 27, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 29, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 28, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 31, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 27, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 29, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 28, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 26, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 26, RGB(255, 255, 255))
+        SendMessage(sci, Constant.SCI_MARKERSETBACK, 25, RGB(160, 160, 160))
+        SendMessage(sci, Constant.SCI_MARKERSETFORE, 25, RGB(255, 255, 255))
 
         ' Stored as the tab's Name below, which ties the first tab to this document.
-        Pointer = SendMessage(sci, SciMsg.SCI_GETDOCPOINTER, 0, 0)
-        SendMessage(sci, SciMsg.SCI_AUTOCSETIGNORECASE, 1, 0)
+        Pointer = SendMessage(sci, Constant.SCI_GETDOCPOINTER, 0, 0)
+        SendMessage(sci, Constant.SCI_AUTOCSETIGNORECASE, 1, 0)
 
         EditorFontName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "EditorFontName", Nothing)
 
@@ -91,7 +91,7 @@ Partial Public Class Form1
                 TabControl1.TabPages(0).ToolTipText = My.Application.CommandLineArgs(0).ToString
                 Dim Encoding As String = DetectFileEncoding(My.Application.CommandLineArgs(0).ToString)
                 FileString = FileOpenEncoding(My.Application.CommandLineArgs(0).ToString, Encoding)
-                SendMessageString(sci, SciMsg.SCI_SETTEXT, 0, FileString)
+                SendMessageString(sci, Constant.SCI_SETTEXT, 0, FileString)
                 SendMessage(sci, 2014, 0, 0)
                 SendMessage(sci, 2175, 0, 0)
 
@@ -134,11 +134,11 @@ Partial Public Class Form1
             ' The menu's Checked state decides the toggle, so it must start in step with the
             ' editor's margin.
             If LineNuToolStripMenuItem.Checked = True Then
-                SendMessage(sci, SciMsg.SCI_SETMARGINWIDTHN, 0, 0)
+                SendMessage(sci, Constant.SCI_SETMARGINWIDTHN, 0, 0)
                 LineNuToolStripMenuItem.Checked = False
             Else
                 ' Margin 0 is 34 pixels wide for line numbers. Width 0 hides it.
-                SendMessage(sci, SciMsg.SCI_SETMARGINWIDTHN, 0, 34)
+                SendMessage(sci, Constant.SCI_SETMARGINWIDTHN, 0, 34)
                 LineNuToolStripMenuItem.Checked = True
             End If
         Catch ex As Exception
@@ -149,10 +149,10 @@ Partial Public Class Form1
     Private Sub WhiteSpacesAndTabsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WhiteSpacesAndTabsToolStripMenuItem.Click
         Try
             If WhiteSpacesAndTabsToolStripMenuItem.Checked = True Then
-                SendMessage(sci, SciMsg.SCI_SETVIEWWS, 0, 0)
+                SendMessage(sci, Constant.SCI_SETVIEWWS, 0, 0)
                 WhiteSpacesAndTabsToolStripMenuItem.Checked = False
             Else
-                SendMessage(sci, SciMsg.SCI_SETVIEWWS, 1, 0)
+                SendMessage(sci, Constant.SCI_SETVIEWWS, 1, 0)
                 WhiteSpacesAndTabsToolStripMenuItem.Checked = True
             End If
         Catch ex As Exception
@@ -164,10 +164,10 @@ Partial Public Class Form1
     Private Sub ShowIndentGuideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowIndentGuideToolStripMenuItem.Click
         Try
             If ShowIndentGuideToolStripMenuItem.Checked = True Then
-                SendMessage(sci, SciMsg.SCI_SETINDENTATIONGUIDES, 0, 0)
+                SendMessage(sci, Constant.SCI_SETINDENTATIONGUIDES, 0, 0)
                 ShowIndentGuideToolStripMenuItem.Checked = False
             Else
-                SendMessage(sci, SciMsg.SCI_SETINDENTATIONGUIDES, 1, 0)
+                SendMessage(sci, Constant.SCI_SETINDENTATIONGUIDES, 1, 0)
                 ShowIndentGuideToolStripMenuItem.Checked = True
             End If
         Catch ex As Exception
@@ -275,7 +275,7 @@ Partial Public Class Form1
             ' Key and value are sent as UTF-8 bytes, each ending in a NUL.
             Dim k As Byte() = Encoding.UTF8.GetBytes(ZeroTerminated(wParam))
             Dim v As Byte() = Encoding.UTF8.GetBytes(ZeroTerminated(lParam))
-            Return SendMessage(sci, SciMsg.SCI_SETPROPERTY, VarPtr(k), VarPtr(v))
+            Return SendMessage(sci, Constant.SCI_SETPROPERTY, VarPtr(k), VarPtr(v))
         Catch ex As Exception
             MsgBox(ex.Message.ToString & " [53]")
         End Try
@@ -297,10 +297,10 @@ Partial Public Class Form1
                         ' Entries holding '_' or '^' are value or attribute lists and are never
                         ' shown as tips. The first plain match wins.
                         If Not ApiArrayTips(1).Contains("_") And Not ApiArrayTips(1).Contains("^") Then
-                            Dim pos As Integer = SendMessage(sci, SciMsg.SCI_GETCURRENTPOS, 0, Nothing)
-                            SendMessageString(sci, SciMsg.SCI_CALLTIPSHOW, pos, ApiArrayTips(1))
-                            SendMessage(sci, SciMsg.SCI_CALLTIPSETBACK, RGB(255, 255, 225), Nothing)
-                            SendMessage(sci, SciMsg.SCI_CALLTIPSETFORE, RGB(128, 164, 0), Nothing)
+                            Dim pos As Integer = SendMessage(sci, Constant.SCI_GETCURRENTPOS, 0, Nothing)
+                            SendMessageString(sci, Constant.SCI_CALLTIPSHOW, pos, ApiArrayTips(1))
+                            SendMessage(sci, Constant.SCI_CALLTIPSETBACK, RGB(255, 255, 225), Nothing)
+                            SendMessage(sci, Constant.SCI_CALLTIPSETFORE, RGB(128, 164, 0), Nothing)
                             Exit For
                         End If
                     End If
@@ -314,14 +314,14 @@ Partial Public Class Form1
     Sub Chars()
 
         Try
-            Dim CharsNu As Integer = SendMessage(sci, SciMsg.SCI_GETTEXTLENGTH, 0, 0)
+            Dim CharsNu As Integer = SendMessage(sci, Constant.SCI_GETTEXTLENGTH, 0, 0)
             CharsNoLabel.Text = CharsNu
 
             Dim Cols As Integer
-            Dim CurrentCursorPos As Integer = SendMessage(sci, SciMsg.SCI_GETCURRENTPOS, Nothing, Nothing)
+            Dim CurrentCursorPos As Integer = SendMessage(sci, Constant.SCI_GETCURRENTPOS, Nothing, Nothing)
             ' Scintilla columns start at 0 and count a tab as its full width, so 1 is added for
             ' display.
-            Cols = SendMessage(sci, SciMsg.SCI_GETCOLUMN, CurrentCursorPos, Nothing) + 1
+            Cols = SendMessage(sci, Constant.SCI_GETCOLUMN, CurrentCursorPos, Nothing) + 1
 
             ColLabel.Text = Cols
 
@@ -335,9 +335,9 @@ Partial Public Class Form1
 
         Try
             Dim CurrentLine As Integer
-            Dim CurrentDocumentLine As Integer = SendMessage(sci, SciMsg.SCI_GETCURRENTPOS, Nothing, Nothing)
+            Dim CurrentDocumentLine As Integer = SendMessage(sci, Constant.SCI_GETCURRENTPOS, Nothing, Nothing)
             ' Line numbers from Scintilla start at 0, so 1 is added for display.
-            CurrentLine = SendMessage(sci, SciMsg.SCI_LINEFROMPOSITION, CurrentDocumentLine, Nothing) + 1
+            CurrentLine = SendMessage(sci, Constant.SCI_LINEFROMPOSITION, CurrentDocumentLine, Nothing) + 1
             LineLabel.Text = CurrentLine
         Catch ex As Exception
             MsgBox(ex.Message.ToString & " [1]")
@@ -355,7 +355,7 @@ Partial Public Class Form1
             ' Value lists, attribute lists and the API list each use their own separator
             ' character, and it must be set before every SCI_AUTOCSHOW. 94 is '^' for attribute
             ' lists, 95 is '_' for value lists and 124 is '|' for the keyword lists.
-            SendMessage(sci, SciMsg.SCI_AUTOCSETSEPARATOR, 94, 0)
+            SendMessage(sci, Constant.SCI_AUTOCSETSEPARATOR, 94, 0)
             Dim TagString As String = GetCurrentTag()
 
             For TagIndex = 0 To ApiListBox.Items.Count - 1
@@ -392,7 +392,7 @@ Partial Public Class Form1
                                 End If
                             Next
                             If Not FinalAttributeString = "" Then
-                                SendMessageString(sci, SciMsg.SCI_AUTOCSHOW, Nothing, FinalAttributeString)
+                                SendMessageString(sci, Constant.SCI_AUTOCSHOW, Nothing, FinalAttributeString)
                                 BreakNotify = False
                                 BreakAutocompletion = False
                                 Exit Sub
@@ -409,7 +409,7 @@ Partial Public Class Form1
             ' '=' after an HTML attribute or ':' after a style property asks for that name's value
             ' list.
             If GetOneCharacter() = "=" Or GetOneCharacter() = ":" Then
-                SendMessage(sci, SciMsg.SCI_AUTOCSETSEPARATOR, 95, 0)
+                SendMessage(sci, Constant.SCI_AUTOCSETSEPARATOR, 95, 0)
                 Dim AttributeString As String = GetCurrentAttribute()
 
                 For AttributeIndex = 0 To ApiListBox.Items.Count - 1
@@ -417,7 +417,7 @@ Partial Public Class Form1
                     If Attribute.Contains("|") Then
                         Dim AttributeArray As String() = Split(Attribute, "|")
                         If AttributeArray(0) = AttributeString And AttributeArray(1).Contains("_") And AttributeArray(0).Contains(AttributeString) Then
-                            SendMessageString(sci, SciMsg.SCI_AUTOCSHOW, Nothing, AttributeArray(1))
+                            SendMessageString(sci, Constant.SCI_AUTOCSHOW, Nothing, AttributeArray(1))
                             BreakNotify = False
                             BreakAutocompletion = False
                             Exit Sub
@@ -426,9 +426,9 @@ Partial Public Class Form1
                 Next
             End If
             ' A list already shown by an earlier branch is left open.
-            If SendMessage(sci, SciMsg.SCI_AUTOCACTIVE, Nothing, Nothing) = 0 Then
+            If SendMessage(sci, Constant.SCI_AUTOCACTIVE, Nothing, Nothing) = 0 Then
 
-                SendMessage(sci, SciMsg.SCI_AUTOCSETSEPARATOR, 124, 0)
+                SendMessage(sci, Constant.SCI_AUTOCSETSEPARATOR, 124, 0)
                 ' The typed length tells Scintilla how many characters before the caret the chosen
                 ' item replaces. For example, "str" gives 3.
                 Dim ApiLength As Integer = GetCurrentWord.length
@@ -436,7 +436,7 @@ Partial Public Class Form1
 
                     'Check for API
                     If GetOneCharacter() <> " " And AutoCompleteApiList.Contains(GetCurrentWord()) Then
-                        SendMessageString(sci, SciMsg.SCI_AUTOCSHOW, ApiLength, AutoCompleteApiList)
+                        SendMessageString(sci, Constant.SCI_AUTOCSHOW, ApiLength, AutoCompleteApiList)
                         BreakNotify = False
                         BreakAutocompletion = False
                         Exit Sub
@@ -445,14 +445,14 @@ Partial Public Class Form1
             End If
 
             If Not AutoCompleteCustomList = "" Then
-                If SendMessage(sci, SciMsg.SCI_AUTOCACTIVE, Nothing, Nothing) = 0 Then
-                    SendMessage(sci, SciMsg.SCI_AUTOCSETSEPARATOR, 124, 0)
+                If SendMessage(sci, Constant.SCI_AUTOCACTIVE, Nothing, Nothing) = 0 Then
+                    SendMessage(sci, Constant.SCI_AUTOCSETSEPARATOR, 124, 0)
                     ' R is one more than the word length, so this list needs a word of at least
                     ' two characters. For example, "ab" gives 3.
                     Dim R As Integer = GetCurrentWord().length + 1
                     If R >= 3 Then
                         If GetOneCharacter() <> " " And AutoCompleteCustomList.Contains(GetCurrentWord()) Then
-                            SendMessageString(sci, SciMsg.SCI_AUTOCSHOW, R, AutoCompleteCustomList)
+                            SendMessageString(sci, Constant.SCI_AUTOCSHOW, R, AutoCompleteCustomList)
                             BreakNotify = False
                             BreakAutocompletion = False
                             Exit Sub
