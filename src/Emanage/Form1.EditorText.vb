@@ -118,7 +118,7 @@ Partial Public Class Form1
     ''' <remarks></remarks>
     Sub GotoLine(ByVal LineNo As Integer)
         ' LineNo is 1-based, and the editor is given the zero-based line.
-        SendMessage(Constant.sci, 2024, LineNo - 1, 0)
+        SendMessage(Constant.sci, SCI_GOTOLINE, LineNo - 1, 0)
     End Sub
 
     ''' <summary>
@@ -130,7 +130,7 @@ Partial Public Class Form1
         Try
             BreakNotify = True
             ' The reported size counts the NUL: 6 gives a 6-byte buffer and 5 returned bytes.
-            Dim size As Integer = SendMessage(Constant.sci, 2161, 0, 0)
+            Dim size As Integer = SendMessage(Constant.sci, SCI_GETSELTEXT, 0, 0)
             If size <= 0 Then
                 BreakNotify = False
                 Return String.Empty
@@ -138,7 +138,7 @@ Partial Public Class Form1
 
             Dim b(0 To size - 2) As Byte
             Dim bptr As IntPtr = Marshal.AllocHGlobal(size)
-            SendMessage(Constant.sci, 2161, size, bptr)
+            SendMessage(Constant.sci, SCI_GETSELTEXT, size, bptr)
             Marshal.Copy(bptr, b, 0, size - 1)
             Marshal.FreeHGlobal(bptr)
             bptr = IntPtr.Zero
@@ -158,7 +158,7 @@ Partial Public Class Form1
     Public Function GetCurrentWord()
         ' The scan starts one before the caret and walks backwards. With the caret at 0 the loop
         ' never runs and the result is empty.
-        Dim startPos As Integer = SendMessage(Constant.sci, 2008, 0, 0) - 1
+        Dim startPos As Integer = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0) - 1
         Dim word As String = ""
         Dim charCode As Integer
         For i As Integer = startPos To 0 Step -1
@@ -182,7 +182,7 @@ Partial Public Class Form1
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetCurrentHTMLCode()
-        Dim startPos As Integer = SendMessage(Constant.sci, 2008, 0, 0) - 1
+        Dim startPos As Integer = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0) - 1
         Dim word As String = ""
         Dim charCode As Integer
         For i As Integer = startPos To 0 Step -1
@@ -199,7 +199,7 @@ Partial Public Class Form1
     End Function
 
     Public Function GetOneCharacter()
-        Dim startPos As Integer = SendMessage(Constant.sci, 2008, 0, 0) - 1
+        Dim startPos As Integer = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0) - 1
         Dim charCode As Integer
         charCode = SendMessage(Constant.sci, 2007, startPos, 0)
         ' A code of zero or below gives Nothing instead of a character.
@@ -214,7 +214,7 @@ Partial Public Class Form1
     Public Function GetCurrentTag()
         Dim number As Int32 = 0
 
-        Dim startPos As Integer = SendMessage(Constant.sci, 2008, 0, 0) - 1
+        Dim startPos As Integer = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0) - 1
         Dim word As String = ""
         Dim charCode As Integer
         For i As Integer = startPos To 0 Step -1
@@ -245,7 +245,7 @@ Partial Public Class Form1
 
     Public Function GetCurrentTips()
         Dim number As Int32 = 0
-        Dim startPos As Integer = SendMessage(Constant.sci, 2008, 0, 0) - 1
+        Dim startPos As Integer = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0) - 1
         Dim word As String = ""
         Dim charCode As Integer
         ' Number counts characters back from the caret, 1 being the one just before it.
@@ -283,7 +283,7 @@ Partial Public Class Form1
     End Function
 
     Public Function GetCurrentAttribute()
-        Dim startPos As Integer = SendMessage(Constant.sci, 2008, 0, 0) - 1
+        Dim startPos As Integer = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0) - 1
         Dim word As String = ""
         Dim charCode As Integer
         For i As Integer = startPos To 0 Step -1
@@ -323,7 +323,7 @@ Partial Public Class Form1
     ''' <remarks></remarks>
     Public ReadOnly Property ScreenX() As Integer
         Get
-            Return GetSystemMetrics(0)
+            Return GetSystemMetrics(SM_CXSCREEN)
         End Get
     End Property
 
@@ -335,7 +335,7 @@ Partial Public Class Form1
     ''' <remarks></remarks>
     Public ReadOnly Property ScreenY() As Integer
         Get
-            Return GetSystemMetrics(1)
+            Return GetSystemMetrics(SM_CYSCREEN)
         End Get
     End Property
 

@@ -92,16 +92,16 @@ Partial Public Class Form1
         SendMessage(sci, 2096, -1, 0)
         ' Shows indentation guides in mode 1. Style 37 is the indentation-guide style, so its
         ' background is set next.
-        SendMessage(sci, 2132, 1, 0)
+        SendMessage(sci, SCI_SETINDENTATIONGUIDES, 1, 0)
         SendMessage(sci, SCI_STYLESETBACK, 37, RGB(250, 250, 250))
 
         ' Background colours for markers 0, 1 and 2.
-        SendMessage(sci, 2042, 0, RGB(0, 150, 0))
-        SendMessage(sci, 2042, 1, RGB(0, 0, 255))
-        SendMessage(sci, 2042, 2, RGB(160, 160, 160))
+        SendMessage(sci, SCI_MARKERSETBACK, 0, RGB(0, 150, 0))
+        SendMessage(sci, SCI_MARKERSETBACK, 1, RGB(0, 0, 255))
+        SendMessage(sci, SCI_MARKERSETBACK, 2, RGB(160, 160, 160))
 
         ' Marker 2 gets symbol 2.
-        SendMessage(sci, 2040, 2, 2)
+        SendMessage(sci, SCI_MARKERDEFINE, 2, 2)
 
         ' Like the caret line colour, the caret colour goes in wParam.
         SendMessage(sci, SCI_SETCARETFORE, RGB(0, 0, 0), 0)

@@ -92,8 +92,8 @@ Partial Public Class Form1
                 Dim Encoding As String = DetectFileEncoding(My.Application.CommandLineArgs(0).ToString)
                 FileString = FileOpenEncoding(My.Application.CommandLineArgs(0).ToString, Encoding)
                 SendMessageString(sci, Constant.SCI_SETTEXT, 0, FileString)
-                SendMessage(sci, 2014, 0, 0)
-                SendMessage(sci, 2175, 0, 0)
+                SendMessage(sci, SCI_SETSAVEPOINT, 0, 0)
+                SendMessage(sci, SCI_EMPTYUNDOBUFFER, 0, 0)
 
                 SaveStamp(My.Application.CommandLineArgs(0).ToString, Encoding, -1)
                 SetFormTitle()

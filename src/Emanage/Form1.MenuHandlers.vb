@@ -144,7 +144,7 @@ Partial Public Class Form1
         ' -1 means no matching brace is known, and nothing is moved.
         If MatchingBracePos = -1 Then
         Else
-            SendMessage(sci, 2160, MatchingBracePos, MatchingBracePos)
+            SendMessage(sci, SCI_SETSEL, MatchingBracePos, MatchingBracePos)
         End If
     End Sub
 
@@ -346,8 +346,8 @@ Partial Public Class Form1
 L0:
         ColorDialog1.FullOpen = True
         Res = ColorDialog1.ShowDialog()
-        ' 1 is DialogResult.OK; any other result leaves the text untouched.
-        If Res = 1 Then
+        ' Any result but OK leaves the text untouched.
+        If Res = DialogResult.OK Then
             CurrColor = ColorTranslator.ToHtml(ColorDialog1.Color)
             Selection = GetSelText()
             ' A 7-character selection containing "#", such as "#1A2B3C", is taken as a colour and
@@ -359,15 +359,14 @@ L0:
                     ' With no selection, the same position is passed as both arguments before
                     ' inserting, so the colour goes in at the caret.
                     CRTL = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
-                    SendMessage(sci, 2160, CRTL, CRTL)
+                    SendMessage(sci, SCI_SETSEL, CRTL, CRTL)
                     SendMessageString(sci, SCI_REPLACESEL, 0, CurrColor)
                 Else 'Yes
                     ' Selected text that already equals the chosen colour is left alone.
                     If Selection = CurrColor Then
                     Else
                         Res = MessageBox.Show("Replace Selected Text """ & Selection & """ with Color """ & CurrColor & """?", "Replace", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                        ' 6 is DialogResult.Yes.
-                        If Res = 6 Then 'Yes
+                        If Res = DialogResult.Yes Then
                             SendMessageString(sci, SCI_REPLACESEL, 0, CurrColor)
                         End If
                     End If

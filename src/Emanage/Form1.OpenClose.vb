@@ -189,8 +189,7 @@ Partial Public Class Form1
                 FileOpen(FileName(1))
             Else
                 Dim r As Integer = MessageBox.Show(FileName(1) & " doesn't exist. Create it?", "Create new file", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                ' 6 is DialogResult.Yes, 7 No and 2 Cancel.
-                If r = 6 Then
+                If r = DialogResult.Yes Then
                     FileSaveEncoding(FileName(1), Nothing, "UTF-8 without BOM")
                     FileOpen(FileName(1))
                 End If
@@ -389,7 +388,7 @@ Partial Public Class Form1
         If TabControl1.SelectedTab.ImageIndex = 1 Then
             SaveRecentFiles(TabControl1.SelectedTab.ToolTipText)
             Dim r As Integer = MessageBox.Show("Save File """ & TabControl1.SelectedTab.Text & """?", "Save", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-            If r = 6 Then
+            If r = DialogResult.Yes Then
                 FileSave()
                 ' The tab closes only when SaveDone is 1 after FileSave.
                 If SaveDone = 1 Then
@@ -403,7 +402,7 @@ Partial Public Class Form1
 
                 End If
             End If
-            If r = 7 Then
+            If r = DialogResult.No Then
                 If TabControl1.SelectedTab.ToolTipText <> "" Then
                     RemoveStamp(TabControl1.SelectedTab.ToolTipText)
                 Else
@@ -416,7 +415,7 @@ Partial Public Class Form1
                     TabControl1_Click(Nothing, Nothing)
                 End If
             End If
-            If r = 2 Then
+            If r = DialogResult.Cancel Then
                 TimerFileStamp.Enabled = True
                 CancelDone = 1
             End If
@@ -481,7 +480,7 @@ jumpoverClose:
     End Sub
     Public Sub FileDelete()
         Dim r As Integer = MessageBox.Show("This file """ & TabControl1.SelectedTab.ToolTipText & """" & vbCr & "will be deleted from your disk and this document will be close." & vbCr & "Continue?", "Delete File", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If r = 6 Then
+        If r = DialogResult.Yes Then
             ' An untitled tab has an empty tooltip, which fails this check, so nothing is deleted
             ' or closed.
             If System.IO.File.Exists(TabControl1.SelectedTab.ToolTipText) Then

@@ -215,7 +215,7 @@ Partial Public Class Form1
 
                 If OccurrencesNo = 0 Then
                     If Find.InSelection.Checked = True Then
-                        SearchFromPos = SendMessage(sci, 2008, 0, 0)
+                        SearchFromPos = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
                         SearchToPos = SendMessage(sci, SCI_GETSELECTIONEND, 0, 0)
                         SendMessage(sci, SCI_TARGETFROMSELECTION, 0, 0)
 
@@ -254,7 +254,7 @@ Partial Public Class Form1
             Next ReplaceCount
 
             If Find.InSelection.Checked = True Then
-                SendMessage(sci, 2026, SearchToPos, 0)
+                SendMessage(sci, SCI_SETANCHOR, SearchToPos, 0)
             Else
                 RestoreLinePos()
             End If

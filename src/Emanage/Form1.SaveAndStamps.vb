@@ -54,7 +54,7 @@ Partial Public Class Form1
                     ' editor switches to the new document below.
                     Pointer = SendMessage(Constant.sci, Constant.SCI_GETDOCPOINTER, 0, 0)
                     SendMessage(Constant.sci, Constant.SCI_ADDREFDOCUMENT, 0, Pointer)
-                    Pointer = SendMessage(Constant.sci, 2375, 0, 0)
+                    Pointer = SendMessage(Constant.sci, Constant.SCI_CREATEDOCUMENT, 0, 0)
                     ' The pointer is stored as the tab's Name. FileSaveAll reads it back with
                     ' SCI_SETDOCPOINTER to switch to this tab's text.
                     myTabPages.Name = Pointer
@@ -140,8 +140,8 @@ Partial Public Class Form1
                 Dim r As Integer
                 r = SaveFileDialog1.ShowDialog()
 
-                ' A result of 1 is DialogResult.OK. Any other result cancels the save.
-                If r = 1 Then
+                ' Any result but OK cancels the save.
+                If r = DialogResult.OK Then
 
                     ' The stamp timer stays off from before the write until SaveStamp has stored
                     ' the new write time, so it never runs between the two.
@@ -165,8 +165,8 @@ Partial Public Class Form1
                     SaveStamp(SaveFileDialog1.FileName, FileEncoding)
                     TimerFileStamp.Enabled = True
 
-                    SendMessage(Constant.sci, 2014, 0, 0)
-                    SendMessage(Constant.sci, 2175, 0, 0)
+                    SendMessage(Constant.sci, Constant.SCI_SETSAVEPOINT, 0, 0)
+                    SendMessage(Constant.sci, Constant.SCI_EMPTYUNDOBUFFER, 0, 0)
                     SetFormTitle()
                     UpdateCheckedDocuments()
 
@@ -188,8 +188,8 @@ Partial Public Class Form1
                 SaveStamp(TabControl1.SelectedTab.ToolTipText, FileEncoding)
                 TimerFileStamp.Enabled = True
 
-                SendMessage(Constant.sci, 2014, 0, 0)
-                SendMessage(Constant.sci, 2175, 0, 0)
+                SendMessage(Constant.sci, Constant.SCI_SETSAVEPOINT, 0, 0)
+                SendMessage(Constant.sci, Constant.SCI_EMPTYUNDOBUFFER, 0, 0)
                 SetFormTitle()
                 UpdateCheckedDocuments()
 
@@ -309,7 +309,7 @@ Partial Public Class Form1
                         Dim r As Integer
                         r = SaveFileDialog1.ShowDialog()
 
-                        If r = 1 Then
+                        If r = DialogResult.OK Then
 
                             TimerFileStamp.Enabled = False
 
@@ -332,7 +332,7 @@ Partial Public Class Form1
                             ' The tab saved may not be the selected one, which the save point's
                             ' notice would mark saved; its own mark is cleared below.
                             BreakNotify = True
-                            SendMessage(Constant.sci, 2014, 0, 0)
+                            SendMessage(Constant.sci, Constant.SCI_SETSAVEPOINT, 0, 0)
                             ' ImageIndex 1 marks a tab with unsaved changes, and setting 0 clears
                             ' the mark. SaveAllStatus enables Save All while any tab still has 1.
                             TabControl1.TabPages.Item(TabIndex).ImageIndex = 0
@@ -358,7 +358,7 @@ Partial Public Class Form1
                         TimerFileStamp.Enabled = True
 
                         BreakNotify = True
-                        SendMessage(Constant.sci, 2014, 0, 0)
+                        SendMessage(Constant.sci, Constant.SCI_SETSAVEPOINT, 0, 0)
                         TabControl1.TabPages.Item(TabIndex).ImageIndex = 0
                         ToolStripButtonSave.Enabled = False
                         MenuFileSave.Enabled = False
@@ -415,7 +415,7 @@ Partial Public Class Form1
 
             End If
 
-            If r = 1 Then
+            If r = DialogResult.OK Then
 
                 If TabControl1.SelectedTab.ToolTipText = "" Then
                     FileEncoding = GetFileEncoding(TabControl1.SelectedTab.Text)
@@ -439,8 +439,8 @@ Partial Public Class Form1
                 TabControl1.SelectedTab.ToolTipText = SaveFileDialog1.FileName
                 TabControl1.SelectedTab.Text = NameSplit.Name
 
-                SendMessage(Constant.sci, 2014, 0, 0)
-                SendMessage(Constant.sci, 2175, 0, 0)
+                SendMessage(Constant.sci, Constant.SCI_SETSAVEPOINT, 0, 0)
+                SendMessage(Constant.sci, Constant.SCI_EMPTYUNDOBUFFER, 0, 0)
                 SetFormTitle()
                 SaveStamp(SaveFileDialog1.FileName, FileEncoding)
 
@@ -481,7 +481,7 @@ Partial Public Class Form1
                 r = SaveFileDialog1.ShowDialog()
             End If
 
-            If r = 1 Then
+            If r = DialogResult.OK Then
                 ' A copy takes the current tab's encoding, looked up by its path or, untitled, by its
                 ' caption. The tab keeps its own path, caption and stamp.
                 Dim FileEncoding As String = GetFileEncoding(If(TabControl1.SelectedTab.ToolTipText = "", TabControl1.SelectedTab.Text, TabControl1.SelectedTab.ToolTipText))
@@ -513,8 +513,8 @@ Partial Public Class Form1
 
                 FileString = FileOpenEncoding(FileName, FileEncoding)
                 SendMessageString(Constant.sci, Constant.SCI_SETTEXT, 0, FileString)
-                SendMessage(Constant.sci, 2014, 0, 0)
-                SendMessage(Constant.sci, 2175, 0, 0)
+                SendMessage(Constant.sci, Constant.SCI_SETSAVEPOINT, 0, 0)
+                SendMessage(Constant.sci, Constant.SCI_EMPTYUNDOBUFFER, 0, 0)
             End If
             ' Position is restored whether or not the reload was confirmed.
             RestorePos()
@@ -630,9 +630,9 @@ Partial Public Class Form1
             Form1.SendMessage(sci, SCI_GOTOLINE, CurrentLinePos, 0)
             ' SCI_FINDCOLUMN turns the saved line and column back into a document position.
             Dim PosBeforeDelection As Integer = Form1.SendMessage(sci, SCI_FINDCOLUMN, CurrentLinePos, CurrentColumnPos)
-            Form1.SendMessage(sci, 2141, PosBeforeDelection, 0)
-            Form1.SendMessage(sci, 2160, PosBeforeDelection, PosBeforeDelection)
-            Form1.SendMessage(sci, 2380, PosBeforeDelection, 0)
+            Form1.SendMessage(sci, SCI_SETCURRENTPOS, PosBeforeDelection, 0)
+            Form1.SendMessage(sci, SCI_SETSEL, PosBeforeDelection, PosBeforeDelection)
+            Form1.SendMessage(sci, SCI_SETFOCUS, PosBeforeDelection, 0)
 
         Catch ex As Exception
             MsgBox(ex.Message.ToString & " [37]")
@@ -656,11 +656,11 @@ Partial Public Class Form1
 
                 LineFirstVisible = Form1.SendMessage(sci, SCI_GETFIRSTVISIBLELINE, 0, 0)
                 xOffset = Form1.SendMessage(sci, 2221, 0, 0)
-                Line = Form1.SendMessage(sci, 2009, 0, 0)
+                Line = Form1.SendMessage(sci, SCI_GETANCHOR, 0, 0)
                 CaretType = Form1.SendMessage(sci, 2398, 0, 0)
                 SelectionEnd = Form1.SendMessage(sci, 2423, 0, 0)
                 SelectionStart = Form1.SendMessage(sci, 2275, 0, 0)
-                Column = Form1.SendMessage(sci, 2008, 0, 0)
+                Column = Form1.SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
                 Lastname = TabControl1.SelectedTab.ToolTipText
                 If Lastname = "" Then
                     Lastname = TabControl1.SelectedTab.Text

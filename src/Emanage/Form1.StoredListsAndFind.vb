@@ -385,7 +385,7 @@ Partial Public Class Form1
         If Find.FindMatchWholeWord.Checked Then SearchFlags = SearchFlags Or SCFIND_WHOLEWORD
         If Find.FindUseRegularExpressions.Checked Then
             SearchFlags = SearchFlags Or SCFIND_REGEXP
-            SearchFlags = SearchFlags Or 4194304
+            SearchFlags = SearchFlags Or SCFIND_POSIX
         End If
         ' Flags are stored in the control, and SearchFindAll replaces them after a hit. They are
         ' therefore set again on every call before searching.
@@ -394,14 +394,14 @@ Partial Public Class Form1
         Dim SearchStartPos As Long
         Dim SearchEndPos As Long
         If CaseSearch Then
-            SearchStartPos = SendMessage(Constant.sci, 2143, 0, 0)
-            SearchEndPos = SendMessage(Constant.sci, 2145, 0, 0)
+            SearchStartPos = SendMessage(Constant.sci, SCI_GETSELECTIONSTART, 0, 0)
+            SearchEndPos = SendMessage(Constant.sci, SCI_GETSELECTIONEND, 0, 0)
         Else
             If Not Find.FindSearchUp.Checked Then
-                SearchStartPos = SendMessage(Constant.sci, 2145, 0, 0)
-                SearchEndPos = SendMessage(Constant.sci, 2183, 0, 0)
+                SearchStartPos = SendMessage(Constant.sci, SCI_GETSELECTIONEND, 0, 0)
+                SearchEndPos = SendMessage(Constant.sci, SCI_GETTEXTLENGTH, 0, 0)
             Else
-                SearchStartPos = SendMessage(Constant.sci, 2143, 0, 0)
+                SearchStartPos = SendMessage(Constant.sci, SCI_GETSELECTIONSTART, 0, 0)
                 ' A target end below the start makes SCI_SEARCHINTARGET search backwards, so
                 ' searching up scans toward position 0.
                 SearchEndPos = 0
@@ -419,11 +419,11 @@ Partial Public Class Form1
             ' The wrap retry keeps the direction: searching down restarts at 0, and searching up
             ' runs back to 0.
             If Find.FindSearchUp.Checked Then
-                SearchStartPos = SendMessage(Constant.sci, 2183, 0, 0)
+                SearchStartPos = SendMessage(Constant.sci, SCI_GETTEXTLENGTH, 0, 0)
                 SearchEndPos = 0
             Else
                 SearchStartPos = 0
-                SearchEndPos = SendMessage(Constant.sci, 2183, 0, 0)
+                SearchEndPos = SendMessage(Constant.sci, SCI_GETTEXTLENGTH, 0, 0)
             End If
             SendMessage(Constant.sci, SCI_SETTARGETSTART, SearchStartPos, 0)
             SendMessage(Constant.sci, SCI_SETTARGETEND, SearchEndPos, 0)
@@ -455,13 +455,14 @@ Partial Public Class Form1
         Try
             BreakNotify = True
             ' Highlight mode runs only for terms holding at least one letter, digit or underscore.
-            ' Otherwise it sends 2505 with 0 and the CharsNoLabel value and returns False.
-            ' CharsNoLabel.Text must parse as an integer, or CInt throws into the Catch.
+            ' Otherwise it sends SCI_INDICATORCLEARRANGE with 0 and the CharsNoLabel value and
+            ' returns False. CharsNoLabel.Text must parse as an integer, or CInt throws into the
+            ' Catch.
             If Not Count Then
                 Dim re As New System.Text.RegularExpressions.Regex("([a-zA-Z0-9_]+)")
                 Dim m As Match = re.Match(FindWhat)
                 If Not m.Success Then
-                    SendMessage(Constant.sci, 2505, 0, CInt(CharsNoLabel.Text))
+                    SendMessage(Constant.sci, SCI_INDICATORCLEARRANGE, 0, CInt(CharsNoLabel.Text))
                     BreakNotify = False
                     Return False
                 End If
@@ -477,7 +478,7 @@ Partial Public Class Form1
             If Find.FindMatchWholeWord.Checked Or Not Count Then SearchFlags = SearchFlags Or SCFIND_WHOLEWORD
             If Find.FindUseRegularExpressions.Checked Then
                 SearchFlags = SearchFlags Or SCFIND_REGEXP
-                SearchFlags = SearchFlags Or 4194304
+                SearchFlags = SearchFlags Or SCFIND_POSIX
             End If
 
             SendMessage(Constant.sci, SCI_SETSEARCHFLAGS, SearchFlags, 0)
@@ -541,7 +542,7 @@ Partial Public Class Form1
                     OccurrencesNo = OccurrencesNo + 1
                 Else
                     If OccurrencesNo = 0 Then
-                        SendMessage(Constant.sci, 2505, 0, CInt(CharsNoLabel.Text))
+                        SendMessage(Constant.sci, SCI_INDICATORCLEARRANGE, 0, CInt(CharsNoLabel.Text))
                     End If
                     If Count Then
                         MessageBox.Show(OccurrencesNo.ToString + " Match(es) Occurrence(s)", "Match", MessageBoxButtons.OK, MessageBoxIcon.Information)

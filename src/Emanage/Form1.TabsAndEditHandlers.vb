@@ -103,11 +103,11 @@ Partial Public Class Form1
             Dim CurLine As Integer
             Dim PreLine As Integer
 
-            currentPos = SendMessage(Constant.sci, 2008, 0, 0)
-            ' SendMessage 2129 gives the caret column. Adding 1 makes CurLine = 1 mean the caret
+            currentPos = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0)
+            ' SCI_GETCOLUMN gives the caret column. Adding 1 makes CurLine = 1 mean the caret
             ' is at column 0, which is where it sits right after a newline.
-            CurLine = SendMessage(Constant.sci, 2129, currentPos, 0) + 1
-            PreLine = SendMessage(Constant.sci, 2166, currentPos, 0) + 1
+            CurLine = SendMessage(Constant.sci, SCI_GETCOLUMN, currentPos, 0) + 1
+            PreLine = SendMessage(Constant.sci, SCI_LINEFROMPOSITION, currentPos, 0) + 1
 
             ' LastLine makes the indent run only once per line, so later typing on the same line
             ' does not reset its indentation.
@@ -116,12 +116,12 @@ Partial Public Class Form1
                 If CurLine = 1 Then
 
                     Dim l1 As Integer = SendMessage(Constant.sci, 2127, PreLine - 2, 0) 'Get last line indentation
-                    SendMessage(Constant.sci, 2126, PreLine - 1, l1) 'Set current line indentation
+                    SendMessage(Constant.sci, SCI_SETLINEINDENTATION, PreLine - 1, l1) 'Set current line indentation
 
-                    Dim position As Integer = SendMessage(Constant.sci, 2128, PreLine - 1, 0) 'get current indentation position
+                    Dim position As Integer = SendMessage(Constant.sci, SCI_GETLINEINDENTPOSITION, PreLine - 1, 0) 'get current indentation position
                     ' Both ends of the selection go to the indent position. This leaves the caret
                     ' after the copied indentation with nothing selected.
-                    SendMessage(Constant.sci, 2160, position, position) ' Set the cursor after newline charachter + auto indent
+                    SendMessage(Constant.sci, SCI_SETSEL, position, position) ' Set the cursor after newline charachter + auto indent
                 End If
                 LastLine = PreLine
 
@@ -157,12 +157,12 @@ Partial Public Class Form1
     Private Sub TabControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         Try
 
-            Pointer = SendMessage(Constant.sci, 2357, 0, 0)
+            Pointer = SendMessage(Constant.sci, SCI_GETDOCPOINTER, 0, 0)
             ' The document is switched only when the selected tab's pointer differs from the one
             ' loaded. This avoids resetting margins, highlighting and position when the same tab
             ' is clicked again.
             If Pointer <> TabControl1.SelectedTab.Name Then
-                SendMessage(Constant.sci, 2358, 1, TabControl1.SelectedTab.Name)
+                SendMessage(Constant.sci, SCI_SETDOCPOINTER, 1, TabControl1.SelectedTab.Name)
 
                 MarginWidth()
                 Highlight("", "")
@@ -354,17 +354,17 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CutToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CutToolStripMenuItem1.Click
-        SendMessage(Constant.sci, 2177, 0, 0)
+        SendMessage(Constant.sci, SCI_CUT, 0, 0)
     End Sub
 
     Private Sub CopyToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem1.Click
-        SendMessage(Constant.sci, 2178, 0, 0)
+        SendMessage(Constant.sci, SCI_COPY, 0, 0)
     End Sub
 
     Private Sub PasteToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasteToolStripMenuItem1.Click
         ' BreakNotify is held True only for the duration of the paste.
         BreakNotify = True
-        SendMessage(Constant.sci, 2179, 0, 0)
+        SendMessage(Constant.sci, SCI_PASTE, 0, 0)
         BreakNotify = False
     End Sub
 
@@ -377,11 +377,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub UndoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UndoToolStripMenuItem.Click
-        SendMessage(Constant.sci, 2176, 0, 0)
+        SendMessage(Constant.sci, SCI_UNDO, 0, 0)
     End Sub
 
     Private Sub RedoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RedoToolStripMenuItem.Click
-        SendMessage(Constant.sci, 2011, 0, 0)
+        SendMessage(Constant.sci, SCI_REDO, 0, 0)
     End Sub
 
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
@@ -441,12 +441,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub LineSplitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineSplitToolStripMenuItem.Click
-        SendMessage(Constant.sci, 2287, 0, 0)
+        SendMessage(Constant.sci, SCI_TARGETFROMSELECTION, 0, 0)
         SendMessage(Constant.sci, 2289, 0, 0)
     End Sub
 
     Private Sub LinesJoinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinesJoinToolStripMenuItem.Click
-        SendMessage(Constant.sci, 2287, 0, 0)
+        SendMessage(Constant.sci, SCI_TARGETFROMSELECTION, 0, 0)
         SendMessage(Constant.sci, 2288, 0, 0)
 
     End Sub
@@ -478,10 +478,10 @@ Partial Public Class Form1
                         SetFocus(Constant.sci)
 
                         If reload = vbYes Then
-                            ' 2357 returns the document shown in the editor. It is restored at the
-                            ' end because each matching tab's document is swapped in to replace
-                            ' its text.
-                            Dim currentPos As Integer = SendMessage(Constant.sci, 2357, 0, 0)
+                            ' SCI_GETDOCPOINTER returns the document shown in the editor. It is
+                            ' restored at the end because each matching tab's document is swapped
+                            ' in to replace its text.
+                            Dim currentPos As Integer = SendMessage(Constant.sci, SCI_GETDOCPOINTER, 0, 0)
                             Dim tabindex As Integer = TabControl1.SelectedIndex
                             Dim tabpageencod As String = DetectFileEncoding(fstampsave(0))
 
@@ -495,16 +495,16 @@ Partial Public Class Form1
                                     ' document in, set the text, mark it as the save point and
                                     ' empty its undo buffer so the reloaded text counts as
                                     ' unmodified.
-                                    SendMessage(Constant.sci, 2358, 0, docPointer)
-                                    SendMessageString(Constant.sci, 2181, 0, FileString)
-                                    SendMessage(Constant.sci, 2014, 0, 0)
-                                    SendMessage(Constant.sci, 2175, 0, 0)
+                                    SendMessage(Constant.sci, SCI_SETDOCPOINTER, 0, docPointer)
+                                    SendMessageString(Constant.sci, SCI_SETTEXT, 0, FileString)
+                                    SendMessage(Constant.sci, SCI_SETSAVEPOINT, 0, 0)
+                                    SendMessage(Constant.sci, SCI_EMPTYUNDOBUFFER, 0, 0)
 
                                 End If
 
                             Next tp
 
-                            SendMessage(Constant.sci, 2358, 0, currentPos)
+                            SendMessage(Constant.sci, SCI_SETDOCPOINTER, 0, currentPos)
                             Dim fileencod As String = GetFileEncoding(fstampsave(0))
                             ' The new stamp is stored whether the user answers Yes or No, so the
                             ' same outside change is not reported again on the next tick.
@@ -612,15 +612,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SendMessage(Constant.sci, 2177, 0, 0)
+        SendMessage(Constant.sci, SCI_CUT, 0, 0)
     End Sub
 
     Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SendMessage(Constant.sci, 2178, 0, 0)
+        SendMessage(Constant.sci, SCI_COPY, 0, 0)
     End Sub
 
     Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SendMessage(Constant.sci, 2179, 0, 0)
+        SendMessage(Constant.sci, SCI_PASTE, 0, 0)
     End Sub
 
     Private Sub ReplaceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReplaceToolStripMenuItem.Click
