@@ -34,16 +34,15 @@ Partial Public Class Form1
         Try
             Dim Pos As Integer
             Dim PosMatch As Integer
-            Dim Line As Integer
+            Dim Column As Integer
 
             Pos = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
             PosMatch = SendMessage(sci, SCI_BRACEMATCH, Pos, 0)
             If PosMatch >= 0 Then
                 SendMessage(sci, SCI_BRACEHIGHLIGHT, Pos, PosMatch)
-                ' Despite its name, Line holds the brace's column, which SETHIGHLIGHTGUIDE uses to
-                ' light the indentation guide at that column.
-                Line = SendMessage(sci, SCI_GETCOLUMN, Pos, 0)
-                SendMessage(sci, SCI_SETHIGHLIGHTGUIDE, Line, 0)
+                ' SETHIGHLIGHTGUIDE lights the indentation guide at the brace's column.
+                Column = SendMessage(sci, SCI_GETCOLUMN, Pos, 0)
+                SendMessage(sci, SCI_SETHIGHLIGHTGUIDE, Column, 0)
                 MatchingBracePos = PosMatch
                 GotoMatchingBraceToolStripMenuItem.Enabled = True
             Else
@@ -52,8 +51,8 @@ Partial Public Class Form1
                 PosMatch = SendMessage(sci, SCI_BRACEMATCH, Pos - 1, 0)
                 If PosMatch >= 0 Then
                     SendMessage(sci, SCI_BRACEHIGHLIGHT, Pos - 1, PosMatch)
-                    Line = SendMessage(sci, SCI_GETCOLUMN, Pos - 1, 0)
-                    SendMessage(sci, SCI_SETHIGHLIGHTGUIDE, Line, 0)
+                    Column = SendMessage(sci, SCI_GETCOLUMN, Pos - 1, 0)
+                    SendMessage(sci, SCI_SETHIGHLIGHTGUIDE, Column, 0)
                     MatchingBracePos = PosMatch
                     GotoMatchingBraceToolStripMenuItem.Enabled = True
                 Else

@@ -334,7 +334,7 @@ Partial Public Class Form1
     End Sub
     Private Sub ColorPickerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorPickerToolStripMenuItem.Click
         Dim Res As Integer, CurrColor As String, Selection As String
-        Dim CRTL As Integer
+        Dim CaretPos As Integer
         Selection = GetSelText()
         If Selection.Length < 1 Then
         Else
@@ -358,8 +358,8 @@ L0:
                 If Selection.Length < 1 Then 'No
                     ' With no selection, the same position is passed as both arguments before
                     ' inserting, so the colour goes in at the caret.
-                    CRTL = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
-                    SendMessage(sci, SCI_SETSEL, CRTL, CRTL)
+                    CaretPos = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
+                    SendMessage(sci, SCI_SETSEL, CaretPos, CaretPos)
                     SendMessageString(sci, SCI_REPLACESEL, 0, CurrColor)
                 Else 'Yes
                     ' Selected text that already equals the chosen colour is left alone.
@@ -532,8 +532,8 @@ L0:
     Private Sub ToggleBookmarkToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToggleBookmarkToolStripMenuItem1.Click
 
         ' The bookmark goes on the line that holds the caret.
-        Dim CRTLineIndex As Integer = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
-        Dim ILine As Integer = SendMessage(sci, SCI_LINEFROMPOSITION, CRTLineIndex, 0)
+        Dim CaretPos As Integer = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
+        Dim ILine As Integer = SendMessage(sci, SCI_LINEFROMPOSITION, CaretPos, 0)
         Dim iResult As Integer
         iResult = SendMessage(sci, SCI_MARKERGET, ILine, 0)
         If iResult = 0 Then 'Add
@@ -544,8 +544,8 @@ L0:
     End Sub
     Private Sub NextBookmarkToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextBookmarkToolStripMenuItem1.Click
 
-        Dim CRTLineIndex As Integer = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
-        Dim ILine As Integer = SendMessage(sci, SCI_LINEFROMPOSITION, CRTLineIndex, 0) 'Line Cursor
+        Dim CaretPos As Integer = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
+        Dim ILine As Integer = SendMessage(sci, SCI_LINEFROMPOSITION, CaretPos, 0) 'Line Cursor
         ' The search starts one line below the caret and wraps to the top; with no bookmarks,
         ' nothing moves.
         ILine = ILine + 1
@@ -573,8 +573,8 @@ L0:
 
         Dim ILine As Integer
         Dim iResult As Integer
-        Dim CRTLineIndex As Integer = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
-        ILine = SendMessage(sci, SCI_LINEFROMPOSITION, CRTLineIndex, 0)
+        Dim CaretPos As Integer = SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
+        ILine = SendMessage(sci, SCI_LINEFROMPOSITION, CaretPos, 0)
         ILine = ILine - 1
         Dim LF As Integer = SendMessage(sci, SCI_GETLINECOUNT, 0, 0)
         For x = ILine To 0 Step -1 'Reverse For Loop

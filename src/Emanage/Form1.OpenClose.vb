@@ -31,8 +31,8 @@ Partial Public Class Form1
             MyBase.WndProc(m)
             If (m.Msg = Constant.WM_NOTIFY And Not BreakNotify) Then
                 Dim SCN As SCNotification = Marshal.PtrToStructure(m.LParam, GetType(SCNotification))
-                Dim sender As Integer = SCN.nmhdr.code
-                Select Case sender
+                Dim code As Integer = SCN.nmhdr.code
+                Select Case code
                     Case Constant.SCN_CHARADDED
                         ' The handlers send messages of their own. The flag keeps the
                         ' notifications those messages cause from re-entering this Select.
@@ -45,26 +45,25 @@ Partial Public Class Form1
                         If GetOneCharacter() = "(" Then CallTips()
                     Case Constant.SCN_MARGINCLICK
                         BreakNotify = True
-                        Dim pos As Integer
                         Dim line As Integer
+                        Dim markers As Integer
                         Dim level As Integer
-                        ' pos holds a line number, not a character position. The marker and fold
-                        ' calls below take a line.
-                        pos = SendMessage(Constant.sci, Constant.SCI_LINEFROMPOSITION, SCN.position, 0)
+                        ' The marker and fold calls below take the clicked line.
+                        line = SendMessage(Constant.sci, Constant.SCI_LINEFROMPOSITION, SCN.position, 0)
                         If SCN.margin = 1 Then
                             ' The result is a marker bit mask. Only a line with no markers at all
                             ' gets marker 2; any marker on the line leads to a delete of marker 2.
-                            line = SendMessage(Constant.sci, Constant.SCI_MARKERGET, pos, 0)
-                            If line = 0 Then
-                                SendMessage(Constant.sci, Constant.SCI_MARKERADD, pos, 2)
+                            markers = SendMessage(Constant.sci, Constant.SCI_MARKERGET, line, 0)
+                            If markers = 0 Then
+                                SendMessage(Constant.sci, Constant.SCI_MARKERADD, line, 2)
                             Else
-                                SendMessage(Constant.sci, Constant.SCI_MARKERDELETE, pos, 2)
+                                SendMessage(Constant.sci, Constant.SCI_MARKERDELETE, line, 2)
                             End If
                         End If
                         If SCN.margin = 2 Then
-                            level = SendMessage(Constant.sci, Constant.SCI_GETFOLDLEVEL, pos, 0)
+                            level = SendMessage(Constant.sci, Constant.SCI_GETFOLDLEVEL, line, 0)
                             If level > 9200 Then
-                                SendMessage(Constant.sci, Constant.SCI_TOGGLEFOLD, pos, 0)
+                                SendMessage(Constant.sci, Constant.SCI_TOGGLEFOLD, line, 0)
                             End If
                         End If
                     Case Constant.SCN_DOUBLECLICK

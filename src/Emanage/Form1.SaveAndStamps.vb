@@ -646,21 +646,21 @@ Partial Public Class Form1
 
             If TabControl1.SelectedIndex <> -1 Then
                 Dim LineFirstVisible As Integer
-                Dim Line As Integer
+                Dim Anchor As Integer
+                Dim DocLineFromVisible As Integer
+                Dim CaretPos As Integer
                 Dim xOffset As Integer
-                Dim Column As Integer
-                Dim CaretType As Integer
-                Dim SelectionEnd As Integer
-                Dim SelectionStart As Integer
+                Dim SelectionMode As Integer
+                Dim ScrollWidth As Integer
                 Dim Lastname As String
 
                 LineFirstVisible = Form1.SendMessage(sci, SCI_GETFIRSTVISIBLELINE, 0, 0)
-                xOffset = Form1.SendMessage(sci, 2221, 0, 0)
-                Line = Form1.SendMessage(sci, SCI_GETANCHOR, 0, 0)
-                CaretType = Form1.SendMessage(sci, 2398, 0, 0)
-                SelectionEnd = Form1.SendMessage(sci, 2423, 0, 0)
-                SelectionStart = Form1.SendMessage(sci, 2275, 0, 0)
-                Column = Form1.SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
+                DocLineFromVisible = Form1.SendMessage(sci, 2221, 0, 0)
+                Anchor = Form1.SendMessage(sci, SCI_GETANCHOR, 0, 0)
+                xOffset = Form1.SendMessage(sci, 2398, 0, 0)
+                SelectionMode = Form1.SendMessage(sci, 2423, 0, 0)
+                ScrollWidth = Form1.SendMessage(sci, 2275, 0, 0)
+                CaretPos = Form1.SendMessage(sci, SCI_GETCURRENTPOS, 0, 0)
                 Lastname = TabControl1.SelectedTab.ToolTipText
                 If Lastname = "" Then
                     Lastname = TabControl1.SelectedTab.Text
@@ -669,9 +669,8 @@ Partial Public Class Form1
                 My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++\SavePos")
                 ' The value is named by full path, or by caption for an unsaved tab. It holds
                 ' seven fields in this order:
-                ' LineFirstVisible|xOffset|Line|Column|CaretType|SelectionEnd|SelectionStart.
-                ' Column is fourth though read last.
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++\SavePos", Lastname, LineFirstVisible.ToString & "|" & xOffset.ToString & "|" & Line.ToString & "|" & Column.ToString & "|" & CaretType.ToString & "|" & SelectionEnd.ToString & "|" & SelectionStart.ToString)
+                ' LineFirstVisible|DocLineFromVisible|Anchor|CaretPos|xOffset|SelectionMode|ScrollWidth.
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++\SavePos", Lastname, LineFirstVisible.ToString & "|" & DocLineFromVisible.ToString & "|" & Anchor.ToString & "|" & CaretPos.ToString & "|" & xOffset.ToString & "|" & SelectionMode.ToString & "|" & ScrollWidth.ToString)
 
             End If
 

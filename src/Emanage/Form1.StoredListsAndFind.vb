@@ -20,51 +20,51 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub SaveFtpSites(ByVal FTPInfo As String, Optional ByVal DeleteSiteName As String = "")
         Dim Site As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FTP", Nothing)
-        Dim RetSites() As String
-        Dim RetSites2() As String
-        Dim RetSites0 As String
-        Dim RetSiteName() As String
+        Dim SiteEntries() As String
+        Dim SiteFields() As String
+        Dim SiteEntry As String
+        Dim ListedSiteFields() As String
         Dim Count As Integer
 
         If DeleteSiteName = "" Then
             If FTPInfo <> "" Or Site <> "" Then
                 ' Split on an empty or missing value yields one empty string. Contains("") is
                 ' true, so that entry is skipped below.
-                RetSites = Split(Site, "|", , vbTextCompare)
+                SiteEntries = Split(Site, "|", , vbTextCompare)
                 If FTPInfo <> "" Then
                     Site = FTPInfo
                 End If
-                For Each RetSites0 In RetSites
-                    RetSites2 = Split(RetSites0, "^", , vbTextCompare)
+                For Each SiteEntry In SiteEntries
+                    SiteFields = Split(SiteEntry, "^", , vbTextCompare)
                     ' A stored entry is left out when the list built so far has an entry of that
                     ' name. A non-empty FTPInfo goes first and is followed by at most 14 older
                     ' entries. With FTPInfo empty, Site still holds the whole stored string, so
                     ' every name is found and the list is rebuilt unchanged. Contains is an
                     ' ordinal, case-sensitive test that Option Compare Text does not affect.
-                    If Not ("|" & Site).Contains("|" & RetSites2(0) & "^") Then
+                    If Not ("|" & Site).Contains("|" & SiteFields(0) & "^") Then
                         If Site = "" Then
-                            Site = RetSites0
+                            Site = SiteEntry
                         Else
                             Count += 1
-                            Site = Site & "|" & RetSites0
+                            Site = Site & "|" & SiteEntry
                             If Count = 14 Then Exit For
                         End If
                     End If
                 Next
             End If
         Else
-            RetSites = Split(Site, "|", , vbTextCompare)
+            SiteEntries = Split(Site, "|", , vbTextCompare)
             Site = ""
 
-            For Each RetSites0 In RetSites
-                RetSites2 = Split(RetSites0, "^", , vbTextCompare)
+            For Each SiteEntry In SiteEntries
+                SiteFields = Split(SiteEntry, "^", , vbTextCompare)
                 ' Under Option Compare Text this comparison ignores case, so "Home" also deletes
                 ' "home". Deleting applies no size limit.
-                If RetSites2(0) <> DeleteSiteName Then
+                If SiteFields(0) <> DeleteSiteName Then
                     If Site = "" Then
-                        Site = RetSites0
+                        Site = SiteEntry
                     Else
-                        Site = Site & "|" & RetSites0
+                        Site = Site & "|" & SiteEntry
                     End If
                 End If
             Next
@@ -75,17 +75,17 @@ Partial Public Class Form1
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "FTP", Site)
 
-            RetSites = Site.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
+            SiteEntries = Site.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
             Count = 0
             UploadToolStripMenuItem.DropDownItems.Clear()
             FileUploadMenu.DropDownItems.Clear()
-            For Each RetSites0 In RetSites
+            For Each SiteEntry In SiteEntries
                 Count += 1
-                RetSiteName = Split(RetSites0, "^", , vbTextCompare)
-                Ftp.SiteName.Items.Add(RetSiteName(0))
+                ListedSiteFields = Split(SiteEntry, "^", , vbTextCompare)
+                Ftp.SiteName.Items.Add(ListedSiteFields(0))
                 Dim FtpDropDownSite As ToolStripItem
-                FtpDropDownSite = UploadToolStripMenuItem.DropDownItems.Add(RetSiteName(0), Nothing, AddressOf FTPUpload)
-                FtpDropDownSite = FileUploadMenu.DropDownItems.Add(RetSiteName(0), Nothing, AddressOf FTPUpload)
+                FtpDropDownSite = UploadToolStripMenuItem.DropDownItems.Add(ListedSiteFields(0), Nothing, AddressOf FTPUpload)
+                FtpDropDownSite = FileUploadMenu.DropDownItems.Add(ListedSiteFields(0), Nothing, AddressOf FTPUpload)
             Next
             ' A "-" item becomes a separator in the drop-down. The command items route through
             ' FTPUpload, which tells them apart by text. FileUploadMenu gets only the site names.
@@ -121,19 +121,19 @@ Partial Public Class Form1
             Me.Cursor = Cursors.WaitCursor
             Dim FileName As String = sender.ToString
             Dim Site As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FTP", Nothing)
-            Dim RetSites() As String = Split(Site, "|", , vbTextCompare)
-            For Each RetSiteName As String In RetSites
-                Dim RetSiteNameSubLine() As String = Split(RetSiteName, "^", , vbTextCompare)
+            Dim SiteEntries() As String = Split(Site, "|", , vbTextCompare)
+            For Each SiteEntry As String In SiteEntries
+                Dim SiteFields() As String = Split(SiteEntry, "^", , vbTextCompare)
                 ' Option Compare Text makes this name match case-insensitive. The entry needs all
                 ' six fields; a shorter one raises IndexOutOfRangeException, which ends in the
                 ' Connection form.
-                If RetSiteNameSubLine(0) = FileName Then
+                If SiteFields(0) = FileName Then
                     QuickUploadDir = CType(TabControl1, FlatTabControl.FlatTabControl).SelectedTab.ToolTipText
-                    ftpHost = Trim(RetSiteNameSubLine(1))
-                    user = Trim(RetSiteNameSubLine(2))
-                    pass = Trim(RetSiteNameSubLine(3))
-                    Dim SiteFolder As String = Trim(RetSiteNameSubLine(4))
-                    WebFolderName = Trim(RetSiteNameSubLine(5))
+                    ftpHost = Trim(SiteFields(1))
+                    user = Trim(SiteFields(2))
+                    pass = Trim(SiteFields(3))
+                    Dim SiteFolder As String = Trim(SiteFields(4))
+                    WebFolderName = Trim(SiteFields(5))
                     tab = QuickUploadDir
                     ' String.Contains("") is always true, so an empty local folder passes this
                     ' test and is reported by the ElseIf.
@@ -199,22 +199,22 @@ Partial Public Class Form1
     Public Sub SaveFavoritesDirs(ByVal FileName As String)
         Dim FilesList As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FavoritesDirs", Nothing)
         If (FileName <> "") Or (FilesList <> "") Then
-            Dim RetFavoritesDirs() As String
-            Dim RetFavoritesDirs0 As String
+            Dim FavoriteDirs() As String
+            Dim FavoriteDir As String
             Dim Count As Integer
-            RetFavoritesDirs = Split(FilesList, "|", , vbTextCompare)
+            FavoriteDirs = Split(FilesList, "|", , vbTextCompare)
             FilesList = ""
             If System.IO.Directory.Exists(FileName) Then
                 FilesList = FileName
             End If
-            For Each RetFavoritesDirs0 In RetFavoritesDirs
-                If System.IO.Directory.Exists(RetFavoritesDirs0) Then
-                    If Not ("|" & FilesList & "|").Contains("|" & RetFavoritesDirs0 & "|") Then
+            For Each FavoriteDir In FavoriteDirs
+                If System.IO.Directory.Exists(FavoriteDir) Then
+                    If Not ("|" & FilesList & "|").Contains("|" & FavoriteDir & "|") Then
                         If FilesList = "" Then
-                            FilesList = RetFavoritesDirs0
+                            FilesList = FavoriteDir
                         Else
                             Count += 1
-                            FilesList = FilesList & "|" & RetFavoritesDirs0
+                            FilesList = FilesList & "|" & FavoriteDir
                             If Count = 14 Then Exit For
                         End If
                     End If
@@ -222,13 +222,13 @@ Partial Public Class Form1
             Next
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "FavoritesDirs", FilesList)
-            RetFavoritesDirs = Split(FilesList, "|", , vbTextCompare)
+            FavoriteDirs = Split(FilesList, "|", , vbTextCompare)
             Count = 0
             FavoritesToolStripMenuItem.DropDownItems.Clear()
-            For Each RetFavoritesDirs0 In RetFavoritesDirs
+            For Each FavoriteDir In FavoriteDirs
                 Count += 1
                 Dim FavoritesDirsMenuItem As ToolStripItem
-                FavoritesDirsMenuItem = FavoritesToolStripMenuItem.DropDownItems.Add(RetFavoritesDirs0, Nothing, AddressOf FavoritesDirs)
+                FavoritesDirsMenuItem = FavoritesToolStripMenuItem.DropDownItems.Add(FavoriteDir, Nothing, AddressOf FavoritesDirs)
             Next
             Dim FavoritesDirsMenuCommand As ToolStripItem = FavoritesToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf FavoritesDirs)
             FavoritesDirsMenuCommand = FavoritesToolStripMenuItem.DropDownItems.Add("Add to Favorites", Nothing, AddressOf FavoritesDirs)
@@ -243,23 +243,23 @@ Partial Public Class Form1
     Public Sub SaveRecentFiles(ByVal FileName As String)
         Dim RecentFilesValues As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "RecentFiles", Nothing)
         If (FileName <> "") Or (RecentFilesValues <> "") Then
-            Dim RetRecentFiles() As String
-            Dim RetRecentFilings0 As String
+            Dim RecentFilePaths() As String
+            Dim RecentFile As String
             Dim Count As Integer
-            RetRecentFiles = Split(RecentFilesValues, "|", , vbTextCompare)
+            RecentFilePaths = Split(RecentFilesValues, "|", , vbTextCompare)
             RecentFilesValues = ""
             If System.IO.File.Exists(FileName) Then
                 RecentFilesValues = FileName
             End If
 
-            For Each RetRecentFilings0 In RetRecentFiles
-                If System.IO.File.Exists(RetRecentFilings0) Then
-                    If Not ("|" & RecentFilesValues & "|").Contains("|" & RetRecentFilings0 & "|") Then
+            For Each RecentFile In RecentFilePaths
+                If System.IO.File.Exists(RecentFile) Then
+                    If Not ("|" & RecentFilesValues & "|").Contains("|" & RecentFile & "|") Then
                         If RecentFilesValues = "" Then
-                            RecentFilesValues = RetRecentFilings0
+                            RecentFilesValues = RecentFile
                         Else
                             Count += 1
-                            RecentFilesValues = RecentFilesValues & "|" & RetRecentFilings0
+                            RecentFilesValues = RecentFilesValues & "|" & RecentFile
                             If Count = 14 Then Exit For
                         End If
                     End If
@@ -267,14 +267,14 @@ Partial Public Class Form1
             Next
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "RecentFiles", RecentFilesValues)
-            RetRecentFiles = Split(RecentFilesValues, "|", , vbTextCompare)
+            RecentFilePaths = Split(RecentFilesValues, "|", , vbTextCompare)
             Count = 0
             RecentFilesToolStripMenuItem.DropDownItems.Clear()
-            For Each RetRecentFilings0 In RetRecentFiles
+            For Each RecentFile In RecentFilePaths
                 Count += 1
                 Dim RecentFilesMenuItem As ToolStripItem
                 ' Items are labelled "n: path" from 1, so the newest file is 1.
-                RecentFilesMenuItem = RecentFilesToolStripMenuItem.DropDownItems.Add(Count.ToString + ": " + RetRecentFilings0, Nothing, AddressOf RecentFiles)
+                RecentFilesMenuItem = RecentFilesToolStripMenuItem.DropDownItems.Add(Count.ToString + ": " + RecentFile, Nothing, AddressOf RecentFiles)
             Next
             Dim RecentFilesMenuCommand As ToolStripItem = RecentFilesToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf RecentFiles)
             RecentFilesMenuCommand = RecentFilesToolStripMenuItem.DropDownItems.Add("Open All Recent Files", Nothing, AddressOf RecentFiles)
@@ -290,21 +290,21 @@ Partial Public Class Form1
             Exit Sub
         End If
         LastFindWhatString = FindWhatString
-        Dim FilesList As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FindWhat", Nothing)
-        Dim RetFilesList() As String = Split(FilesList, "|", , vbTextCompare)
+        Dim TermsList As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FindWhat", Nothing)
+        Dim StoredTerms() As String = Split(TermsList, "|", , vbTextCompare)
         Dim Count As Integer
         If FindWhatString <> "" Then
-            If FilesList = "" Then
-                FilesList = FindWhatString
+            If TermsList = "" Then
+                TermsList = FindWhatString
             Else
                 ' The new term is put before the stored list. The result fills both the FindWhat
                 ' and ReplaceWhat lists.
-                FilesList = FindWhatString & "|" & FilesList
-                Dim RetFilesList0 As String
-                For Each RetFilesList0 In RetFilesList
-                    If Not FilesList.Contains(RetFilesList0) Then
+                TermsList = FindWhatString & "|" & TermsList
+                Dim StoredTerm As String
+                For Each StoredTerm In StoredTerms
+                    If Not TermsList.Contains(StoredTerm) Then
                         Count += 1
-                        FilesList = FilesList & "|" & RetFilesList0
+                        TermsList = TermsList & "|" & StoredTerm
                         If Count = 19 Then
                             Exit For
                         End If
@@ -313,19 +313,19 @@ Partial Public Class Form1
             End If
 
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "FindWhat", FilesList)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "FindWhat", TermsList)
         End If
         ' With an empty term and nothing stored, Split returns one empty string, so each list gets
         ' a single blank item.
-        RetFilesList = Split(FilesList, "|", , vbTextCompare)
+        StoredTerms = Split(TermsList, "|", , vbTextCompare)
         Count = 0
         Find.FindWhat.Items.Clear()
         Find.ReplaceWhat.Items.Clear()
-        Dim RetFilesList0b As String
-        For Each RetFilesList0b In RetFilesList
+        Dim Term As String
+        For Each Term In StoredTerms
             Count += 1
-            Find.FindWhat.Items.Add(RetFilesList0b)
-            Find.ReplaceWhat.Items.Add(RetFilesList0b)
+            Find.FindWhat.Items.Add(Term)
+            Find.ReplaceWhat.Items.Add(Term)
         Next
     End Sub
 
@@ -337,34 +337,34 @@ Partial Public Class Form1
                 LastReplaceWithString = ReplaceWithString
                 Exit Sub
             End If
-            Dim FilesList As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "ReplaceWith", Nothing)
-            Dim RetFilesList() As String = Split(FilesList, "|", , vbTextCompare)
+            Dim TermsList As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "ReplaceWith", Nothing)
+            Dim StoredTerms() As String = Split(TermsList, "|", , vbTextCompare)
             Dim Count As Integer
             If ReplaceWithString <> "" Then
-                If FilesList = "" Then
-                    FilesList = ReplaceWithString
+                If TermsList = "" Then
+                    TermsList = ReplaceWithString
                 Else
-                    FilesList = ReplaceWithString & "|" & FilesList
-                    Dim RetFilesList1 As String
-                    For Each RetFilesList1 In RetFilesList
-                        If Not FilesList.Contains(RetFilesList1) Then
+                    TermsList = ReplaceWithString & "|" & TermsList
+                    Dim StoredTerm As String
+                    For Each StoredTerm In StoredTerms
+                        If Not TermsList.Contains(StoredTerm) Then
                             Count += 1
-                            FilesList = FilesList & "|" & RetFilesList1
+                            TermsList = TermsList & "|" & StoredTerm
                             If Count = 19 Then Exit For
                         End If
                     Next
                 End If
 
                 My.Computer.Registry.CurrentUser.CreateSubKey("Software\Emanage++")
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "ReplaceWith", FilesList)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "ReplaceWith", TermsList)
             End If
-            RetFilesList = Split(FilesList, "|", , vbTextCompare)
+            StoredTerms = Split(TermsList, "|", , vbTextCompare)
             Count = 0
             Find.ReplaceWith.Items.Clear()
-            Dim RetFilesList2 As String
-            For Each RetFilesList2 In RetFilesList
+            Dim Term As String
+            For Each Term In StoredTerms
                 Count += 1
-                Find.ReplaceWith.Items.Add(RetFilesList2)
+                Find.ReplaceWith.Items.Add(Term)
             Next
         Catch ex As Exception
             MsgBox(ex.Message.ToString + " [14]")

@@ -10,7 +10,7 @@ Partial Public Class Form1
         Try
 
             Dim StartupPath As String = System.Windows.Forms.Application.StartupPath
-            SendMessage(Constant.sci, 2210, 10, 0) 'SCI_AUTOCSETIGNORECASE  // Case insensitive 
+            SendMessage(Constant.sci, 2210, 10, 0) 'SCI_AUTOCSETMAXHEIGHT: the list shows ten rows
             Dim ApiInfo As String = ""
             ''''''''''' Basic API
             Dim dicApi As New System.IO.DirectoryInfo(StartupPath & "\api")
@@ -100,30 +100,30 @@ Partial Public Class Form1
 
         Try
             Dim currentPos As Integer
-            Dim CurLine As Integer
-            Dim PreLine As Integer
+            Dim Column As Integer
+            Dim Line As Integer
 
             currentPos = SendMessage(Constant.sci, SCI_GETCURRENTPOS, 0, 0)
-            ' SCI_GETCOLUMN gives the caret column. Adding 1 makes CurLine = 1 mean the caret
+            ' SCI_GETCOLUMN gives the caret column. Adding 1 makes Column = 1 mean the caret
             ' is at column 0, which is where it sits right after a newline.
-            CurLine = SendMessage(Constant.sci, SCI_GETCOLUMN, currentPos, 0) + 1
-            PreLine = SendMessage(Constant.sci, SCI_LINEFROMPOSITION, currentPos, 0) + 1
+            Column = SendMessage(Constant.sci, SCI_GETCOLUMN, currentPos, 0) + 1
+            Line = SendMessage(Constant.sci, SCI_LINEFROMPOSITION, currentPos, 0) + 1
 
             ' LastLine makes the indent run only once per line, so later typing on the same line
             ' does not reset its indentation.
-            If LastLine <> PreLine Then
+            If LastLine <> Line Then
 
-                If CurLine = 1 Then
+                If Column = 1 Then
 
-                    Dim l1 As Integer = SendMessage(Constant.sci, 2127, PreLine - 2, 0) 'Get last line indentation
-                    SendMessage(Constant.sci, SCI_SETLINEINDENTATION, PreLine - 1, l1) 'Set current line indentation
+                    Dim LastIndent As Integer = SendMessage(Constant.sci, 2127, Line - 2, 0) 'Get last line indentation
+                    SendMessage(Constant.sci, SCI_SETLINEINDENTATION, Line - 1, LastIndent) 'Set current line indentation
 
-                    Dim position As Integer = SendMessage(Constant.sci, SCI_GETLINEINDENTPOSITION, PreLine - 1, 0) 'get current indentation position
+                    Dim position As Integer = SendMessage(Constant.sci, SCI_GETLINEINDENTPOSITION, Line - 1, 0) 'get current indentation position
                     ' Both ends of the selection go to the indent position. This leaves the caret
                     ' after the copied indentation with nothing selected.
                     SendMessage(Constant.sci, SCI_SETSEL, position, position) ' Set the cursor after newline charachter + auto indent
                 End If
-                LastLine = PreLine
+                LastLine = Line
 
             End If
 
@@ -481,8 +481,7 @@ Partial Public Class Form1
                             ' SCI_GETDOCPOINTER returns the document shown in the editor. It is
                             ' restored at the end because each matching tab's document is swapped
                             ' in to replace its text.
-                            Dim currentPos As Integer = SendMessage(Constant.sci, SCI_GETDOCPOINTER, 0, 0)
-                            Dim tabindex As Integer = TabControl1.SelectedIndex
+                            Dim currentDocument As Integer = SendMessage(Constant.sci, SCI_GETDOCPOINTER, 0, 0)
                             Dim tabpageencod As String = DetectFileEncoding(fstampsave(0))
 
                             FileString = FileOpenEncoding(fstampsave(0), tabpageencod)
@@ -490,7 +489,6 @@ Partial Public Class Form1
                             For Each tp As TabPage In TabControl1.TabPages
                                 If tp.ToolTipText = fstampsave(0) Then
                                     Dim docPointer As Integer = CInt(tp.Name)
-                                    Dim actIndex As Integer = TabControl1.TabPages.IndexOf(tp)
                                     ' A tab's Name holds its Scintilla document pointer. Swap that
                                     ' document in, set the text, mark it as the save point and
                                     ' empty its undo buffer so the reloaded text counts as
@@ -504,7 +502,7 @@ Partial Public Class Form1
 
                             Next tp
 
-                            SendMessage(Constant.sci, SCI_SETDOCPOINTER, 0, currentPos)
+                            SendMessage(Constant.sci, SCI_SETDOCPOINTER, 0, currentDocument)
                             Dim fileencod As String = GetFileEncoding(fstampsave(0))
                             ' The new stamp is stored whether the user answers Yes or No, so the
                             ' same outside change is not reported again on the next tick.
