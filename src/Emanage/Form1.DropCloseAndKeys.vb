@@ -119,13 +119,12 @@ Partial Public Class Form1
                 objFSR = New StreamReader(FileName, System.Text.Encoding.GetEncoding(0))
                 Dim strContent As String = objFSR.ReadToEnd()
                 objFSR.Close()
-                Dim strAllContent As String = strContent
                 Dim intIndex As Int32
-                Dim intCount As Int32 = strAllContent.Length
+                Dim intCount As Int32 = strContent.Length
                 Dim chrChar As Char
                 Dim strChar As String
                 For intIndex = 0 To intCount - 1
-                    chrChar = strAllContent.Chars(intIndex)
+                    chrChar = strContent.Chars(intIndex)
                     strChar = chrChar.ToString()
                     encoding = System.Text.Encoding.GetEncoding("GB18030")
                     ' The first character that takes two bytes in GB18030 relabels the file, and
@@ -161,10 +160,8 @@ Partial Public Class Form1
                     ' with the next file.
                     For Each TP As TabPage In TabControl1.TabPages
                         If TP.ToolTipText = Files(idx) Then
-                            Dim Name As Integer
                             Dim Index As Integer
 
-                            Name = TP.Name
                             Index = TabControl1.TabPages.IndexOf(TP)
 
                             TabControl1.SelectTab(Index) ' Select TP

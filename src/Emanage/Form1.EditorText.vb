@@ -36,15 +36,14 @@ Partial Public Class Form1
 
             Dim b(0 To size - 2) As Byte
 
-            Dim num_copy As Integer
-            Dim retlong As Boolean
+            Dim Copied As Boolean
 
 
             Dim bptr As IntPtr = Marshal.AllocHGlobal(size)
 
-            retlong = SendMessage(Constant.sci, 2182, size, bptr)
+            Copied = SendMessage(Constant.sci, 2182, size, bptr)
 
-            If retlong Then
+            If Copied Then
 
                 Marshal.Copy(bptr, b, 0, size - 1)
                 Marshal.FreeHGlobal(bptr)
@@ -81,7 +80,7 @@ Partial Public Class Form1
             If size <= 1 Then Return String.Empty
 
             Dim b(0 To size - 1) As Byte
-            Dim bptr As IntPtr = Marshal.AllocHGlobal(CType(size - 1, Integer))
+            Dim bptr As IntPtr = Marshal.AllocHGlobal(size - 1)
             SendMessage(Constant.sci, 2027, size - 1, bptr)
             Marshal.Copy(bptr, b, 0, size - 1)
             Marshal.FreeHGlobal(bptr)
@@ -204,8 +203,7 @@ Partial Public Class Form1
         charCode = SendMessage(Constant.sci, 2007, startPos, 0)
         ' A code of zero or below gives Nothing instead of a character.
         If charCode > 0 Then
-            Dim oneChar As String = Chr(charCode)
-            Return oneChar
+            Return Chr(charCode)
         Else
             Return Nothing
         End If

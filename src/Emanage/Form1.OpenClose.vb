@@ -207,7 +207,7 @@ Partial Public Class Form1
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Emanage++", "FavoritesDirs", "")
             FavoritesToolStripMenuItem.DropDownItems.Clear()
             ' The add entry is put back after clearing, so the menu always offers it.
-            Dim tstrip As ToolStripItem = FavoritesToolStripMenuItem.DropDownItems.Add("Add to Favorites", Nothing, AddressOf FavoritesDirs)
+            FavoritesToolStripMenuItem.DropDownItems.Add("Add to Favorites", Nothing, AddressOf FavoritesDirs)
         Else
             Dim FavoriteDir As String = sender.ToString
             If System.IO.Directory.Exists(FavoriteDir) Then
@@ -513,7 +513,6 @@ jumpoverClose:
                 ' Option Compare Text makes this case-insensitive. A file that is already open is
                 ' only activated, not reloaded.
                 If page.ToolTipText = FileName Then
-                    Dim RecentCodeEditor As Integer = page.Name
                     RecentTabIndex = TabControl1.TabPages.IndexOf(page)
                     TabControl1.SelectTab(RecentTabIndex)
                     TabControl1_Click(Nothing, Nothing)

@@ -83,15 +83,14 @@ Partial Public Class Form1
                 Count += 1
                 ListedSiteFields = Split(SiteEntry, "^", , vbTextCompare)
                 Ftp.SiteName.Items.Add(ListedSiteFields(0))
-                Dim FtpDropDownSite As ToolStripItem
-                FtpDropDownSite = UploadToolStripMenuItem.DropDownItems.Add(ListedSiteFields(0), Nothing, AddressOf FTPUpload)
-                FtpDropDownSite = FileUploadMenu.DropDownItems.Add(ListedSiteFields(0), Nothing, AddressOf FTPUpload)
+                UploadToolStripMenuItem.DropDownItems.Add(ListedSiteFields(0), Nothing, AddressOf FTPUpload)
+                FileUploadMenu.DropDownItems.Add(ListedSiteFields(0), Nothing, AddressOf FTPUpload)
             Next
             ' A "-" item becomes a separator in the drop-down. The command items route through
             ' FTPUpload, which tells them apart by text. FileUploadMenu gets only the site names.
-            Dim FtpDropDownUpload As ToolStripItem = UploadToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf FTPUpload)
-            FtpDropDownUpload = UploadToolStripMenuItem.DropDownItems.Add("Site Manager", Nothing, AddressOf FTPUpload)
-            FtpDropDownUpload = UploadToolStripMenuItem.DropDownItems.Add("Empty Recent Files List", Nothing, AddressOf FTPUpload)
+            UploadToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf FTPUpload)
+            UploadToolStripMenuItem.DropDownItems.Add("Site Manager", Nothing, AddressOf FTPUpload)
+            UploadToolStripMenuItem.DropDownItems.Add("Empty Recent Files List", Nothing, AddressOf FTPUpload)
         End If
     End Sub
 
@@ -128,7 +127,7 @@ Partial Public Class Form1
                 ' six fields; a shorter one raises IndexOutOfRangeException, which ends in the
                 ' Connection form.
                 If SiteFields(0) = FileName Then
-                    QuickUploadDir = CType(TabControl1, FlatTabControl.FlatTabControl).SelectedTab.ToolTipText
+                    QuickUploadDir = TabControl1.SelectedTab.ToolTipText
                     ftpHost = Trim(SiteFields(1))
                     user = Trim(SiteFields(2))
                     pass = Trim(SiteFields(3))
@@ -137,8 +136,8 @@ Partial Public Class Form1
                     tab = QuickUploadDir
                     ' String.Contains("") is always true, so an empty local folder passes this
                     ' test and is reported by the ElseIf.
-                    If Not CType(TabControl1, FlatTabControl.FlatTabControl).SelectedTab.ToolTipText.Contains(SiteFolder) Then
-                        MsgBox(CType(TabControl1, FlatTabControl.FlatTabControl).SelectedTab.ToolTipText + " Out of Path " + SiteFolder)
+                    If Not TabControl1.SelectedTab.ToolTipText.Contains(SiteFolder) Then
+                        MsgBox(TabControl1.SelectedTab.ToolTipText + " Out of Path " + SiteFolder)
                         Me.Cursor = Cursors.Default
                         BreakNotify = False
                         Exit For
@@ -227,12 +226,11 @@ Partial Public Class Form1
             FavoritesToolStripMenuItem.DropDownItems.Clear()
             For Each FavoriteDir In FavoriteDirs
                 Count += 1
-                Dim FavoritesDirsMenuItem As ToolStripItem
-                FavoritesDirsMenuItem = FavoritesToolStripMenuItem.DropDownItems.Add(FavoriteDir, Nothing, AddressOf FavoritesDirs)
+                FavoritesToolStripMenuItem.DropDownItems.Add(FavoriteDir, Nothing, AddressOf FavoritesDirs)
             Next
-            Dim FavoritesDirsMenuCommand As ToolStripItem = FavoritesToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf FavoritesDirs)
-            FavoritesDirsMenuCommand = FavoritesToolStripMenuItem.DropDownItems.Add("Add to Favorites", Nothing, AddressOf FavoritesDirs)
-            FavoritesDirsMenuCommand = FavoritesToolStripMenuItem.DropDownItems.Add("Empty Favorites List", Nothing, AddressOf FavoritesDirs)
+            FavoritesToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf FavoritesDirs)
+            FavoritesToolStripMenuItem.DropDownItems.Add("Add to Favorites", Nothing, AddressOf FavoritesDirs)
+            FavoritesToolStripMenuItem.DropDownItems.Add("Empty Favorites List", Nothing, AddressOf FavoritesDirs)
         End If
     End Sub
 
@@ -272,13 +270,12 @@ Partial Public Class Form1
             RecentFilesToolStripMenuItem.DropDownItems.Clear()
             For Each RecentFile In RecentFilePaths
                 Count += 1
-                Dim RecentFilesMenuItem As ToolStripItem
                 ' Items are labelled "n: path" from 1, so the newest file is 1.
-                RecentFilesMenuItem = RecentFilesToolStripMenuItem.DropDownItems.Add(Count.ToString + ": " + RecentFile, Nothing, AddressOf RecentFiles)
+                RecentFilesToolStripMenuItem.DropDownItems.Add(Count.ToString + ": " + RecentFile, Nothing, AddressOf RecentFiles)
             Next
-            Dim RecentFilesMenuCommand As ToolStripItem = RecentFilesToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf RecentFiles)
-            RecentFilesMenuCommand = RecentFilesToolStripMenuItem.DropDownItems.Add("Open All Recent Files", Nothing, AddressOf RecentFiles)
-            RecentFilesMenuCommand = RecentFilesToolStripMenuItem.DropDownItems.Add("Empty Recent Files List", Nothing, AddressOf RecentFiles)
+            RecentFilesToolStripMenuItem.DropDownItems.Add("-", Nothing, AddressOf RecentFiles)
+            RecentFilesToolStripMenuItem.DropDownItems.Add("Open All Recent Files", Nothing, AddressOf RecentFiles)
+            RecentFilesToolStripMenuItem.DropDownItems.Add("Empty Recent Files List", Nothing, AddressOf RecentFiles)
         End If
     End Sub
 
