@@ -164,12 +164,12 @@ Partial Public Class Form1
             charCode = SendMessage(Constant.sci, 2007, i, 0)
             ' Codes of zero or below are skipped rather than ending the scan.
             If charCode > 0 Then
-                Dim oneWord As String = Chr(charCode)
+                Dim oneChar As String = Chr(charCode)
                 ' The stop character is never part of the result. For "color: re|" the result is
                 ' "re".
                 If charCode = 34 Or charCode = 9 Or charCode = 10 Or charCode = 13 Then Exit For
-                If oneWord = " " Or oneWord = "$" Or oneWord = ";" Or oneWord = ":" Or oneWord = "#" Or oneWord = "<" Or oneWord = ">" Or oneWord = "{" Or oneWord = "}" Or oneWord = "(" Or oneWord = ")" Or oneWord = "/" Or oneWord = "\" Or oneWord = "'" Then Exit For
-                word = oneWord & word
+                If oneChar = " " Or oneChar = "$" Or oneChar = ";" Or oneChar = ":" Or oneChar = "#" Or oneChar = "<" Or oneChar = ">" Or oneChar = "{" Or oneChar = "}" Or oneChar = "(" Or oneChar = ")" Or oneChar = "/" Or oneChar = "\" Or oneChar = "'" Then Exit For
+                word = oneChar & word
             End If
         Next
         Return word
@@ -187,11 +187,11 @@ Partial Public Class Form1
         For i As Integer = startPos To 0 Step -1
             charCode = SendMessage(Constant.sci, 2007, i, 0)
             If charCode > 0 Then
-                Dim oneWord As String = Chr(charCode)
+                Dim oneChar As String = Chr(charCode)
                 If charCode = 9 Or charCode = 10 Or charCode = 13 Then Exit For
                 ' Spaces are kept, so "<div cla|" gives "div cla".
-                If oneWord = "<" Then Exit For
-                word = oneWord & word
+                If oneChar = "<" Then Exit For
+                word = oneChar & word
             End If
         Next
         Return word
@@ -226,15 +226,15 @@ Partial Public Class Form1
                 ' A negative code becomes 1, so it matches no stop character.
                 charCode = 1
             End If
-            Dim oneWord As String = Chr(charCode)
+            Dim oneChar As String = Chr(charCode)
             If charCode = 9 Or charCode = 10 Or charCode = 13 Then Exit For
-            If oneWord = "<" Or oneWord = ">" Then Exit For
+            If oneChar = "<" Or oneChar = ">" Then Exit For
             ' A space discards what was collected, so the result is the first word after the
             ' nearest "<" or ">". For "<a href|" the result is "a".
-            If oneWord = " " Then
+            If oneChar = " " Then
                 word = ""
             End If
-            word = Trim(oneWord & word)
+            word = Trim(oneChar & word)
             ' Reaching the start of the text without "<" or ">" returns Nothing.
             If i = 0 Then Return Nothing
         Next
@@ -257,24 +257,24 @@ Partial Public Class Form1
             If charCode < 0 Then
                 Exit For
             End If
-            Dim oneWord As String = Chr(charCode)
+            Dim oneChar As String = Chr(charCode)
             If charCode = 9 Or charCode = 10 Or charCode = 13 Then Exit For
             ' Rule order matters. A "(" or space within the first two characters resets the word
             ' instead of ending the scan, so "alert(a|" and "x = alert(|" both give "alert".
-            If oneWord = ";" Or oneWord = "{" Then
+            If oneChar = ";" Or oneChar = "{" Then
                 Return word.Replace("(", "")
-            ElseIf oneWord = "(" And Not number = 1 And Not number = 2 Then
+            ElseIf oneChar = "(" And Not number = 1 And Not number = 2 Then
                 Return word.Replace("(", "")
-            ElseIf oneWord = " " And Not number = 2 Then
+            ElseIf oneChar = " " And Not number = 2 Then
                 Return word.Replace("(", "")
             End If
-            If oneWord = "(" Then
+            If oneChar = "(" Then
                 word = ""
             End If
-            If oneWord = " " And number = 2 Then
+            If oneChar = " " And number = 2 Then
                 word = ""
             End If
-            word = Trim(oneWord & word)
+            word = Trim(oneChar & word)
             If i = 0 Then Return Nothing
         Next
         Return word.Replace("(", "")
@@ -287,11 +287,11 @@ Partial Public Class Form1
         For i As Integer = startPos To 0 Step -1
             charCode = SendMessage(Constant.sci, 2007, i, 0)
             If charCode > 0 Then
-                Dim oneWord As String = Chr(charCode)
+                Dim oneChar As String = Chr(charCode)
                 If charCode = 34 Or charCode = 9 Or charCode = 10 Or charCode = 13 Then Exit For
                 ' Any "=" is removed after the scan, so "<a href=|" gives "href".
-                If oneWord = "<" Or oneWord = ">" Or oneWord = "{" Or oneWord = "}" Or oneWord = " " Or oneWord = ";" Or oneWord = "'" Then Exit For
-                word = Trim(oneWord & word)
+                If oneChar = "<" Or oneChar = ">" Or oneChar = "{" Or oneChar = "}" Or oneChar = " " Or oneChar = ";" Or oneChar = "'" Then Exit For
+                word = Trim(oneChar & word)
                 ' Reaching the start of the text returns Nothing even when characters were
                 ' collected.
                 If i = 0 Then Return Nothing

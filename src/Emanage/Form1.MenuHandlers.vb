@@ -131,8 +131,8 @@ Partial Public Class Form1
     Private Sub WordWrapToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WordWrapToolStripMenuItem.Click
         ' The Checked state is flipped in step with the wrap mode sent, so the menu tick always
         ' matches the editor.
-        Dim text As Boolean = (Not WordWrapToolStripMenuItem.Checked)
-        If text = True Then
+        Dim WrapOn As Boolean = (Not WordWrapToolStripMenuItem.Checked)
+        If WrapOn = True Then
             SendMessage(sci, SCI_SETWRAPMODE, 1, 0)
             WordWrapToolStripMenuItem.Checked = True
         ElseIf WordWrapToolStripMenuItem.Checked Then
@@ -166,8 +166,9 @@ Partial Public Class Form1
             StartRecordingToolStripMenuItem.Enabled = False
             ContinueRecordingToolStripMenuItem.Enabled = False
             PlaybackToolStripMenuItem.Enabled = False
-            ' This 2078 is matched by the 2079 sent when recording stops.
-            SendEditor(2078, 0, 0)
+            ' This SCI_BEGINUNDOACTION is matched by the SCI_ENDUNDOACTION sent when recording
+            ' stops.
+            SendEditor(SCI_BEGINUNDOACTION, 0, 0)
             PanelMacro.Visible = True
             Border(0)
         Catch ex As Exception
@@ -181,12 +182,12 @@ Partial Public Class Form1
         PlaybackToolStripMenuItem.Enabled = True
         StopRecordingToolStripMenuItem.Enabled = False
         PlaybackToolStripMenuItem.Enabled = True
-        SendEditor(2079, 0, 0)
+        SendEditor(SCI_ENDUNDOACTION, 0, 0)
     End Sub
     Private Sub PlaybackToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlaybackToolStripMenuItem.Click
         ' BreakNotify is set before the replay and cleared after the last key is typed.
         BreakNotify = True
-        SendEditor(2078, 0, 0)
+        SendEditor(SCI_BEGINUNDOACTION, 0, 0)
         ' SendKeys goes to whichever control has focus, so the editor must be focused before the
         ' loop.
         SetFocus(sci)
@@ -242,7 +243,7 @@ Partial Public Class Form1
             ' Each key is typed before the next is sent, so keys and characters keep their order.
             SendKeys.SendWait(Key)
         Next
-        SendEditor(2079, 0, 0)
+        SendEditor(SCI_ENDUNDOACTION, 0, 0)
         BreakNotify = False
     End Sub
     Private Sub ContinueRecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContinueRecordingToolStripMenuItem.Click
@@ -253,7 +254,7 @@ Partial Public Class Form1
         StartRecordingToolStripMenuItem.Enabled = False
         ContinueRecordingToolStripMenuItem.Enabled = False
         PlaybackToolStripMenuItem.Enabled = False
-        SendEditor(2078, 0, 0)
+        SendEditor(SCI_BEGINUNDOACTION, 0, 0)
         PanelMacro.Visible = True
         Border(0)
     End Sub
@@ -419,8 +420,9 @@ L0:
         Try
             ILine = 0
             holder = ""
-            ' The cuts are bracketed by 2078 here and 2079 after the loop.
-            SendEditor(2078, 0, 0)
+            ' The cuts are bracketed by SCI_BEGINUNDOACTION here and SCI_ENDUNDOACTION after the
+            ' loop.
+            SendEditor(SCI_BEGINUNDOACTION, 0, 0)
             Dim x As Long = 0
             ' x only caps the number of passes; the loop normally ends on the line count test.
             While x <= 99999999999
@@ -445,7 +447,7 @@ L0:
                 If ILine > SendMessage(sci, SCI_GETLINECOUNT, 0, 0) Then Exit While
                 x = x + 1
             End While
-            SendEditor(2079, 0, 0)
+            SendEditor(SCI_ENDUNDOACTION, 0, 0)
             ' If nothing was bookmarked, the clipboard is not replaced.
             If holder = "" Then
             Else
@@ -502,7 +504,7 @@ L0:
         Dim iResult As Integer
         Try
             ILine = 0
-            SendEditor(2078, 0, 0)
+            SendEditor(SCI_BEGINUNDOACTION, 0, 0)
 
             Dim x As Long = 0
             While x <= 99999999999
@@ -519,7 +521,7 @@ L0:
                 If ILine > SendMessage(sci, SCI_GETLINECOUNT, 0, 0) Then Exit While
                 x = x + 1
             End While
-            SendEditor(2079, 0, 0)
+            SendEditor(SCI_ENDUNDOACTION, 0, 0)
         Catch ex As Exception
             MsgBox(ex.Message & " [62]")
         End Try
