@@ -79,12 +79,12 @@ Public Class Find
     ''' of -1 means nothing is selected, so the status text is cleared.
     ''' </summary>
     Private Sub CheckedDocuments_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedDocuments.SelectedIndexChanged
-        Dim ia As Integer
-        ia = CheckedDocuments.SelectedIndex
-        If ia = -1 Then
+        Dim Index As Integer
+        Index = CheckedDocuments.SelectedIndex
+        If Index = -1 Then
             ToolStripStatusLabel1.Text = ""
         Else
-            ToolStripStatusLabel1.Text = CheckedDocumentsPath.Items(ia).ToString
+            ToolStripStatusLabel1.Text = CheckedDocumentsPath.Items(Index).ToString
         End If
     End Sub
     Private Sub FindNextButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindNextButton.Click
@@ -147,7 +147,6 @@ Public Class Find
     ''' Lists every .php file under one fixed folder, subfolders included, when that folder exists.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim str As String = ""
         Dim files As IO.FileInfo()
 
         Dim di As IO.DirectoryInfo

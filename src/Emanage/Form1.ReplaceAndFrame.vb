@@ -169,8 +169,8 @@ Partial Public Class Form1
         Dim ReplaceWithLength As Integer
         Dim ReplaceCount As Integer
         Dim Flags As Integer
-        Dim POLength As Integer
-        Dim Actual = 0
+        Dim NextStart As Integer
+        Dim FoundPos = 0
         Dim EmptyMatch As Boolean
 
         Try
@@ -229,10 +229,10 @@ Partial Public Class Form1
                     ' The next search starts at the end of the replaced text, one character on
                     ' after an empty match; past the document's end it stops. If ReplaceWith
                     ' contains ReplaceWhat, the new text is therefore never matched again.
-                    POLength = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
-                    If EmptyMatch Then POLength = POLength + 1
-                    SendMessage(sci, SCI_SETTARGETSTART, POLength, 0)
-                    If SearchToPos < POLength Or POLength > SendMessage(sci, SCI_GETTEXTLENGTH, 0, 0) Then
+                    NextStart = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
+                    If EmptyMatch Then NextStart = NextStart + 1
+                    SendMessage(sci, SCI_SETTARGETSTART, NextStart, 0)
+                    If SearchToPos < NextStart Or NextStart > SendMessage(sci, SCI_GETTEXTLENGTH, 0, 0) Then
                         SearchToPos = SearchToPos + ReplaceWithLength
                         Find.DisableButtons(0)
                         Exit For
@@ -241,11 +241,11 @@ Partial Public Class Form1
 
                     SendMessage(sci, SCI_SETTARGETEND, SearchToPos, 0)
                 End If
-                Actual = SendMessageString(sci, SCI_SEARCHINTARGET, ReplaceWhat.Length, ReplaceWhat)
+                FoundPos = SendMessageString(sci, SCI_SEARCHINTARGET, ReplaceWhat.Length, ReplaceWhat)
 
 
                 ' A match is counted now, and it is replaced on the next pass.
-                If Actual <> -1 Then
+                If FoundPos <> -1 Then
                     OccurrencesNo = OccurrencesNo + 1
 
                 Else
@@ -291,7 +291,7 @@ Partial Public Class Form1
 
         Dim ReplaceWithLength As Integer
         Dim Flags As Integer
-        Dim POLength As Integer
+        Dim NextStart As Integer
         Dim Actual = 0
         Dim Occurrences = 0
         Dim EmptyMatch As Boolean
@@ -357,7 +357,7 @@ Partial Public Class Form1
                 ' loop. Occurrences is the total across all documents.
                 OccurrencesNo = 0
 
-                Dim Actual2 As Integer
+                Dim FoundPos As Integer
                 For Actual = 1 To 999999999
                     If OccurrencesNo <> 0 Then
                         EmptyMatch = SendMessage(sci, SCI_GETTARGETSTART, 0, 0) = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
@@ -376,10 +376,10 @@ Partial Public Class Form1
                         SendMessage(sci, SCI_SETTARGETSTART, 0, 0)
                         SendMessage(sci, SCI_SETTARGETEND, SearchToPos, 0)
                     Else
-                        POLength = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
-                        If EmptyMatch Then POLength = POLength + 1
-                        SendMessage(sci, SCI_SETTARGETSTART, POLength, 0)
-                        If SearchToPos < POLength Or POLength > SendMessage(sci, SCI_GETTEXTLENGTH, 0, 0) Then
+                        NextStart = SendMessage(sci, SCI_GETTARGETEND, 0, 0)
+                        If EmptyMatch Then NextStart = NextStart + 1
+                        SendMessage(sci, SCI_SETTARGETSTART, NextStart, 0)
+                        If SearchToPos < NextStart Or NextStart > SendMessage(sci, SCI_GETTEXTLENGTH, 0, 0) Then
                             SearchToPos = SearchToPos + ReplaceWithLength
                             Find.DisableButtons(0)
                             Exit For
@@ -391,9 +391,9 @@ Partial Public Class Form1
                     End If
 
 
-                    Actual2 = SendMessageString(sci, SCI_SEARCHINTARGET, ReplaceWhat.Length, ReplaceWhat)
+                    FoundPos = SendMessageString(sci, SCI_SEARCHINTARGET, ReplaceWhat.Length, ReplaceWhat)
 
-                    If Actual2 <> -1 Then
+                    If FoundPos <> -1 Then
                         OccurrencesNo = OccurrencesNo + 1
                         Occurrences = Occurrences + 1
                     Else

@@ -35,7 +35,7 @@ Partial Public Class Form1
 
             TabControl1.TabPages.Add("New")
             Dim TabIndex As Integer = TabControl1.TabPages.Count - 1
-            ' TabControl1No counts web pages opened here.
+            ' TabControl1No numbers the new tabs.
             TabControl1No = TabControl1No + 1
 
             For Each myTabPages As TabPage In TabControl1.TabPages
