@@ -162,7 +162,7 @@ Partial Class Form1
         Me.EncodingToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ANSIToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UTF8ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UTF8WithoutDOMToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UTF8WithoutBOMToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UCSBIGToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UCSLittleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LanguageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1043,7 +1043,7 @@ Partial Class Form1
         '
         'EncodingToolStripMenuItem
         '
-        Me.EncodingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ANSIToolStripMenuItem, Me.UTF8ToolStripMenuItem, Me.UTF8WithoutDOMToolStripMenuItem, Me.UCSBIGToolStripMenuItem, Me.UCSLittleToolStripMenuItem})
+        Me.EncodingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ANSIToolStripMenuItem, Me.UTF8ToolStripMenuItem, Me.UTF8WithoutBOMToolStripMenuItem, Me.UCSBIGToolStripMenuItem, Me.UCSLittleToolStripMenuItem})
         Me.EncodingToolStripMenuItem.Name = "EncodingToolStripMenuItem"
         resources.ApplyResources(Me.EncodingToolStripMenuItem, "EncodingToolStripMenuItem")
         '
@@ -1059,11 +1059,11 @@ Partial Class Form1
         resources.ApplyResources(Me.UTF8ToolStripMenuItem, "UTF8ToolStripMenuItem")
         Me.UTF8ToolStripMenuItem.Name = "UTF8ToolStripMenuItem"
         '
-        'UTF8WithoutDOMToolStripMenuItem
+        'UTF8WithoutBOMToolStripMenuItem
         '
-        Me.UTF8WithoutDOMToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        resources.ApplyResources(Me.UTF8WithoutDOMToolStripMenuItem, "UTF8WithoutDOMToolStripMenuItem")
-        Me.UTF8WithoutDOMToolStripMenuItem.Name = "UTF8WithoutDOMToolStripMenuItem"
+        Me.UTF8WithoutBOMToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        resources.ApplyResources(Me.UTF8WithoutBOMToolStripMenuItem, "UTF8WithoutBOMToolStripMenuItem")
+        Me.UTF8WithoutBOMToolStripMenuItem.Name = "UTF8WithoutBOMToolStripMenuItem"
         '
         'UCSBIGToolStripMenuItem
         '

@@ -228,7 +228,7 @@ Partial Public Class Form1
         ' match, EncodingLabel keeps its previous text.
         ANSIToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         UTF8ToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        UTF8WithoutDOMToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        UTF8WithoutBOMToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         UCSBIGToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         UCSLittleToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
 
@@ -243,7 +243,7 @@ Partial Public Class Form1
         End If
 
         If Encoding = "UTF-8 without BOM" Then
-            UTF8WithoutDOMToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+            UTF8WithoutBOMToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
             EncodingLabel.Text = "UTF-8 without BOM"
         End If
 

@@ -34,7 +34,7 @@ Partial Public Class Form1
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "UTF-8", -1)
         SetFormTitle()
     End Sub
-    Private Sub UTF8WithoutDOMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UTF8WithoutDOMToolStripMenuItem.Click
+    Private Sub UTF8WithoutBOMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UTF8WithoutBOMToolStripMenuItem.Click
         SaveStamp(TabControl1.SelectedTab.ToolTipText, "UTF-8 without BOM", -1)
         SetFormTitle()
     End Sub

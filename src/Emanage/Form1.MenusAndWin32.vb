@@ -67,7 +67,7 @@ Partial Public Class Form1
     Friend WithEvents CutToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ANSIToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UTF8ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UTF8WithoutDOMToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UTF8WithoutBOMToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UCSBIGToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UCSLittleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RenameToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem

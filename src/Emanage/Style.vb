@@ -11,7 +11,6 @@ Public Class Style
     Private Sub Style_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-        Dim fontsCollection As New System.Drawing.Text.InstalledFontCollection()
         Dim family As FontFamily
         For Each family In FontFamily.Families
             ComboBoxFonts.Items.Add(family.Name)
