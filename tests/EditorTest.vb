@@ -57,10 +57,10 @@ Public MustInherit Class EditorTest
     End Sub
 
     ''' <summary>
-    ''' Runs Job; each message box it shows is answered with Answer, its text kept in Messages, and
+    ''' Runs Steps; each message box it shows is answered with Answer, its text kept in Messages, and
     ''' each file or folder dialog is cancelled, or, given SaveAs, a file dialog is given that name.
     ''' </summary>
-    Protected Sub Answering(ByVal Job As Action, Optional ByVal Answer As DialogResult = DialogResult.OK, Optional ByVal SaveAs As String = Nothing)
+    Protected Sub Answering(ByVal Steps As Action, Optional ByVal Answer As DialogResult = DialogResult.OK, Optional ByVal SaveAs As String = Nothing)
         Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim Named As New List(Of Form)
         Using Closer As New Timer With {.Interval = 50}
@@ -81,7 +81,7 @@ Public MustInherit Class EditorTest
                                         Next
                                     End Sub
             Closer.Start()
-            Job()
+            Steps()
         End Using
     End Sub
 

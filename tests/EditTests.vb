@@ -1,9 +1,9 @@
 Imports Emanage
 
 ''' <summary>
-''' The Edit, View and Bookmark jobs, run through Form1's menu items and toolbar buttons.
+''' The Edit, View and Bookmark commands, run through Form1's menu items and toolbar buttons.
 ''' </summary>
-Public Class EditJobsTests
+Public Class EditTests
     Inherits EditorTest
 
     Private Const WM_LBUTTONDOWN As Integer = &H201, WM_CHAR As Integer = &H102

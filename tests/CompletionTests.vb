@@ -4,7 +4,7 @@ Imports Emanage
 ''' <summary>
 ''' Auto-completion, call tips, Preferences, Style and the Language menu.
 ''' </summary>
-Public Class CompletionJobsTests
+Public Class CompletionTests
     Inherits EditorTest
 
     Private Const SCI_AUTOCACTIVE As Integer = 2102, SCI_CALLTIPACTIVE As Integer = 2202, SCI_GETLEXER As Integer = 4002

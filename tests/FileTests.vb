@@ -3,9 +3,9 @@ Imports System.Text
 Imports Emanage
 
 ''' <summary>
-''' The file jobs, run through Form1's menu items and toolbar buttons on files each test makes.
+''' The file commands, run through Form1's menu items and toolbar buttons on files each test makes.
 ''' </summary>
-Public Class FileJobsTests
+Public Class FileTests
     Inherits EditorTest
 
     <Fact>

@@ -4,7 +4,7 @@ Imports Emanage
 ''' <summary>
 ''' Macro recording into the Macro panel and playback with SendKeys.
 ''' </summary>
-Public Class MacroJobsTests
+Public Class MacroTests
     Inherits EditorTest
 
     Private Function Recorded() As String()

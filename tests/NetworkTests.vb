@@ -10,7 +10,7 @@ Imports Emanage
 ''' Open Web Page, the FTP Site Manager and Upload, the Explorer panel and Favorites. The web page
 ''' and the FTP server are served on 127.0.0.1 by the test (the FTP server is Debian's pyftpdlib).
 ''' </summary>
-Public Class NetworkJobsTests
+Public Class NetworkTests
     Inherits EditorTest
 
     Private Shared Function FreePort() As Integer

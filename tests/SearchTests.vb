@@ -2,9 +2,9 @@ Imports System.IO
 Imports Emanage
 
 ''' <summary>
-''' The Search jobs, run through the Search menu and the Find and Replace dialog.
+''' The Search commands, run through the Search menu and the Find and Replace dialog.
 ''' </summary>
-Public Class SearchJobsTests
+Public Class SearchTests
     Inherits EditorTest
 
     Private Const WM_LBUTTONDBLCLK As Integer = &H203, WM_LBUTTONUP As Integer = &H202, SCI_GETMARGINWIDTHN As Integer = 2243
