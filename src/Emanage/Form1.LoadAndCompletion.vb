@@ -27,7 +27,7 @@ Partial Public Class Form1
         SetFormTitle()
 
         'Create the Scintilla editor
-        Dim SciLexer As IntPtr = LoadLibrary("SciLexer.dll")
+        LoadLibrary("SciLexer.dll")
         ' SciLexer.dll registers the "Scintilla" window class when loaded, so LoadLibrary must
         ' come first. The size follows the form: 800x600 gives 767x455.
         sci = CreateWindowEx(0, "Scintilla", "sciMain", WS_CHILD_VISIBLE_TABSTOP, 8, 83, Me.Width - 33, Me.Height - 145, Me.Handle, 0, New IntPtr(0), Nothing)
