@@ -21,6 +21,9 @@ Public Class FileTests
         Editor.CloseToolStripMenuItem1.PerformClick()
         Answering(Sub() Editor.ToolStripButtonOpen.PerformClick())
         Assert.Equal({"New 1"}, TabTexts())
+        ' A cancelled Open gives the editor back its keys and its watch on outside changes.
+        Assert.True(Control.FromHandle(Constant.sci).Focused)
+        Assert.True(Editor.TimerFileStamp.Enabled)
     End Sub
 
     <Fact>

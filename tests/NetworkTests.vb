@@ -68,6 +68,9 @@ Public Class NetworkTests
         SaveSite("second", "127.0.0.1:21", "u", "p", Folder, "/")
         SaveSite("third", "127.0.0.1:21", "second", "p", Folder, "/")
         Restart()
+        ' The stored value holds the sites alone, and a start leaves it so.
+        Dim Stored As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\Emanage++", "FTP", Nothing))
+        Assert.Equal({"third", "second", "first"}, Stored.Split("|"c).Select(Function(Entry) Entry.Split("^"c)(0)).ToArray())
         Editor.SiteManagerToolStripMenuItem.PerformClick()
         DefaultForm(Of Ftp)().Close()
         Editor.UploadToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem)().Single(Function(Item) Item.Text = "Site Manager").PerformClick()

@@ -549,6 +549,9 @@ jumpoverClose:
             RestorePos()
             Highlight("", "")
             TimerFileStamp.Enabled = True
+        Else
+            TimerFileStamp.Enabled = True
+            EditorFocus()
         End If
         SetFormTitle()
         UpdateCheckedDocuments()

@@ -28,8 +28,8 @@ Partial Public Class Form1
 
         If DeleteSiteName = "" Then
             If FTPInfo <> "" Or Site <> "" Then
-                ' Split on an empty or missing value yields one empty string. Contains("") is
-                ' true, so that entry is skipped below.
+                ' Split on an empty or missing value, or on one that ends in "|", yields an empty
+                ' string. That entry is skipped below.
                 SiteEntries = Split(Site, "|", , vbTextCompare)
                 If FTPInfo <> "" Then
                     Site = FTPInfo
@@ -41,7 +41,7 @@ Partial Public Class Form1
                     ' entries. With FTPInfo empty, Site still holds the whole stored string, so
                     ' every name is found and the list is rebuilt unchanged. Contains is an
                     ' ordinal, case-sensitive test that Option Compare Text does not affect.
-                    If Not ("|" & Site).Contains("|" & SiteFields(0) & "^") Then
+                    If SiteEntry <> "" And Not ("|" & Site).Contains("|" & SiteFields(0) & "^") Then
                         If Site = "" Then
                             Site = SiteEntry
                         Else
